@@ -1,0 +1,55 @@
+Partial Class frmOptions
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkShowSimulationButton As CheckBox
+    Friend WithEvents btnCheckLicenceStatus As Button
+    Friend WithEvents btnTeamViewer As Button
+    Friend WithEvents rbnIxriVo As RadioButton
+    Friend WithEvents tpIxriVo As TabPage
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents btnIxriVoWebSite As Button
+    Friend WithEvents btnProspect As Button
+    Friend WithEvents PictureBox5 As PictureBox
+    Friend WithEvents rbnSiren As RadioButton
+    Friend WithEvents tpAlarms As TabPage
+    Friend WithEvents rbnCheckTestWeb As RadioButton
+    Friend WithEvents rbnCheckOrefWeb As RadioButton
+    Friend WithEvents lblAlarms As Label
+    Friend WithEvents nudAlarmSound As NumericUpDown
+    Friend WithEvents Label1 As Label
+    Friend WithEvents btnPlaySiren As Button
+    Friend WithEvents lblAlarmSound As Label
+    Friend WithEvents btnAlarmSound As Button
+    Friend WithEvents rbnDontCheck As RadioButton
+    Friend WithEvents Label4 As Label
+    Friend WithEvents txtAreaAlarmStr As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents cmbYishuvim As ComboBox
+    Friend WithEvents txtTestAddress As TextBox
+    Friend WithEvents chkInternet As CheckBox
+    Friend WithEvents btnImport As Button
+    Friend WithEvents btnShowDrives As Button
+    Friend WithEvents chkDryContact As CheckBox
+    Friend WithEvents chkPowerAddressControl As CheckBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents rbnAudioSources As RadioButton
+    Friend WithEvents tpAudioSources As TabPage
+    Friend WithEvents dgAudioSourceEnable As DataGridView
+    Friend WithEvents lblAudioSources As Label
+    Friend WithEvents pnlPowerControl0 As Panel
+    Friend WithEvents chkShowPublishBtn As CheckBox
+    Friend WithEvents pnlSelectRc As Panel
+    Friend WithEvents rbnKindVirtual As RadioButton
+    Friend WithEvents rbnKindIAHAL As RadioButton
+    Friend WithEvents rbnKindAdam As RadioButton
+    Friend WithEvents rbnKindSerialPort As RadioButton
+    Friend WithEvents pnlRcData0 As Panel
+    Friend WithEvents txtComm As TextBox
+    Friend WithEvents txtSerialCode As TextBox
+    Friend WithEvents txtRcModel As TextBox
+    Friend WithEvents btnTestIP As Button
+    Friend WithEvents btnAllOn As Button
+    Friend WithEvents btnAllOff As Button
+    Friend WithEvents txtIpAddress As TextBox
+    Friend WithEvents lblRelays As Label
+End Class
