@@ -230,7 +230,7 @@ Module modMain
     Public dvLocations As DataView
     Public MethodName As String
 
-    Public TempTp As DORMELIA.PlaceProperties
+    Public TempTp As CSS.PlaceProperties
     Public All_BackColor As Color
     Public Sel_Back_Color As Color
     Public sel_Fore_Color As Color

@@ -41,7 +41,7 @@ Module modProtocol
     ''' The index advances before the write and wraps from 199 to 0, overwriting the oldest row. The
     ''' table must hold at least 200 rows, or the write fails silently.
     ''' </summary>
-    Friend Sub WriteProtocolRow(ByVal seldate As DORMELIA.Civil_Date, ByVal FileName As String, ByVal ErrorStr As String, ByVal Name As String)
+    Friend Sub WriteProtocolRow(ByVal seldate As CSS.Civil_Date, ByVal FileName As String, ByVal ErrorStr As String, ByVal Name As String)
         Try
             pSettings.ProtocolIndex += 1
             If modMain.pSettings.ProtocolIndex > 199 Then
