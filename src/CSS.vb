@@ -46,4 +46,13 @@ Namespace Global.CSS
         Public dDate As Date
         Public tText As String
     End Structure
+    ''' <summary>
+    ''' A tractate of a daily-study table: its name, its page count and whether its first page
+    ''' has been reached.
+    ''' </summary>
+    Public Structure Book
+        Public Name As String
+        Public NumberPages As Integer
+        Public PageNum1 As Boolean
+    End Structure
 End Namespace

@@ -253,7 +253,7 @@ Module ModCalculateZmanim
                     ' index, or stays -1 if no such day is found.
                     For j As Int16 = SunH To 6
                         Dim hd As Hebrew_Date = JdToHebDate(JD - SunH + j, MasterPlace.nTimeZone + MasterPlace.nSummer)
-                        Dim ChagStr As String = Chag(hd.Year, hd.Month, hd.Day, IsChool(MasterPlace))
+                        Dim ChagStr As String = Hag(hd.Year, hd.Month, hd.Day, IsChool(MasterPlace))
                         If ChagStr = "חג" Then
                             ThursdayNum = j
                             Exit For
@@ -733,16 +733,16 @@ Module ModCalculateZmanim
             Return PlaceDataByNumber(0) '"Jerusalem"
         Else
             With dvWorldLang
-                Return New PlaceProperties() With {.EngName = .Item(IndexRow).Item("English").ToString, .HebName = .Item(IndexRow).Item("Hebrew").ToString,
-                                                    .iHeight = Val(.Item(IndexRow).Item("PlaceHeight")),
-                                                    .Seconds_addition_to_Sunrise = .Item(IndexRow).Item("Seconds_addition_to_Sunrise").ToString,
-                                                   .Seconds_addition_to_Sunset = .Item(IndexRow).Item("Seconds_addition_to_Sunset").ToString,
-                                                   .ConsiderHeightOnSunset = .Item(IndexRow).Item("Consider_Height_On_Sunset"),
-                                                   .Candle_Light_Time = .Item(IndexRow).Item("Candle_Light_Time"),
-                                                   .nLatitude = Val(.Item(IndexRow).Item("Latitude")),
-                                                   .nLongitude = Val(.Item(IndexRow).Item("Longitude")),
-                                                   .nTimeZone = Val(.Item(IndexRow).Item("TimeZone")),
-                                                   .sRegion = .Item(IndexRow).Item("Region")}
+                Return New PlaceProperties() With {.EngName = dvWorldLang.Item(IndexRow).Item("English").ToString, .HebName = dvWorldLang.Item(IndexRow).Item("Hebrew").ToString,
+                                                    .iHeight = Val(dvWorldLang.Item(IndexRow).Item("PlaceHeight")),
+                                                    .Seconds_addition_to_Sunrise = dvWorldLang.Item(IndexRow).Item("Seconds_addition_to_Sunrise").ToString,
+                                                   .Seconds_addition_to_Sunset = dvWorldLang.Item(IndexRow).Item("Seconds_addition_to_Sunset").ToString,
+                                                   .ConsiderHeightOnSunset = dvWorldLang.Item(IndexRow).Item("Consider_Height_On_Sunset"),
+                                                   .Candle_Light_Time = dvWorldLang.Item(IndexRow).Item("Candle_Light_Time"),
+                                                   .nLatitude = Val(dvWorldLang.Item(IndexRow).Item("Latitude")),
+                                                   .nLongitude = Val(dvWorldLang.Item(IndexRow).Item("Longitude")),
+                                                   .nTimeZone = Val(dvWorldLang.Item(IndexRow).Item("TimeZone")),
+                                                   .sRegion = dvWorldLang.Item(IndexRow).Item("Region")}
             End With
         End If
     End Function

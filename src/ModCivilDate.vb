@@ -542,7 +542,7 @@ L0:
 
         Return CInt(Int(DayOfTheYear / 7))
     End Function
-    Public Function Ldate(ByVal JD As Double, ByVal TimeZone As Single, ByVal Summer As Int16, ByVal Format As String) As String
+    Public Function Ldate(ByVal JD As Double, ByVal TimeZone As Single, ByVal Summer As Int16, Optional ByVal Format As String = "") As String
         Dim str50 As String, str As String, Ly As Int16, Lhs As Single, Lm As Int16, Ld As Int16
         NJDTLD(JD, TimeZone, Summer, Ly, Lm, Ld, Lhs)
         str50 = " DEC NOV OCT SEP AUG JUL JUN MAY APR MAR FEB JAN"
@@ -906,7 +906,7 @@ L0:
             Case "ChagOrChol" : HebMonthDateStr = Chag_Shabat_By_CivilDate_Time_TP(JD, TP)
             Case "Next Parasha If Chag"
                 thd = JdToHebDate(JD, TP.nSummer + TP.nTimeZone)
-                s1 = Chag(thd.Year, thd.Month, thd.Day, IsChool(TP))
+                s1 = Hag(thd.Year, thd.Month, thd.Day, IsChool(TP))
                 ' Runs only when Chag returns one of these two texts; the parasha is then taken
                 ' from one week later.
                 If s1 = "חג" Or s1 = "חוה^מ" Then

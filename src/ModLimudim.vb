@@ -391,7 +391,7 @@ Module ModLimudim
         Dim DayID As Short = JdToDay(JD, TP.nSummer + TP.nTimeZone)
         Dim hdd As Single, hhd, hhr, hhy As Short
         NJDTHD(JD + 7 - DayID, TP.nTimeZone, TP.nSummer, hhy, hhr, hhd, hdd)
-        If Chag(hhy, hhr, hhr, IsChool(TP)) = "Hag" Then JD += 7
+        If Hag(hhy, hhr, hhr, IsChool(TP)) = "Hag" Then JD += 7
         ' DayID runs 1 to 7. Days 1 and 7 get fixed labels, and the rest get their weekday name.
         Select Case DayID - 1
             Case 1, 2, 3, 4, 5 : Chumash = WeekDayNameLang(DayID, 1)

@@ -131,6 +131,7 @@ Public Class cBassPlayer
     ''' is started.
     ''' </summary>
     Public Sub CloseClip()
+        myListEnded = False
         Try
             ' Stream handles are unsigned values held in an Integer and may read as negative, so
             ' any non-zero value counts as open.
@@ -551,6 +552,7 @@ Public Class cBassPlayer
                 Else
                     prAudioFilesIndex = 0
                     Timer1.Enabled = False
+                    myListEnded = True
                     RaiseEvent AudioFilesIndexChanged(prAudioFilesIndex)
 
                     Return

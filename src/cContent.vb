@@ -34,7 +34,7 @@ Class cContent
                     sCol = ""
                     DS = ""
                     tS = ""
-                    LongTo3Advance(dtZmanim.Rows(ZM)("ZmanName"), tS, DS, sCol)
+                    LongTo3(dtZmanim.Rows(ZM)("ZmanName"), tS, DS, sCol)
                     ' Captions use U+05F3 in place of the ASCII apostrophe, the same swap made
                     ' to names in the daily rows.
                     sCol = sCol.Replace("'", "׳")
@@ -1223,7 +1223,7 @@ AddColumn:
                     NJDTLD(NJD1, PP.nTimeZone, PP.nSummer, sYear, sMonth, sDay, Hour)
                     JD3 = JdToDay(NJD1, 2.0F)
                     ' A row is made for a Saturday or for a day that Chag reports as "חג".
-                    If JD3 = 7 Or Chag(HebrewYear, HM, HD, IsChool(PP)) = "חג" Then
+                    If JD3 = 7 Or Hag(HebrewYear, HM, HD, IsChool(PP)) = "חג" Then
                         J = J + 1
                         .Rows.Add()
                         .Rows(J - 1).Item(0) = Format(J, "00")

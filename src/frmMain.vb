@@ -577,7 +577,7 @@ StatusFound:
         If FileExist(FileName) Then
             dtEmergencySounds = OpenEmergencySoundsTable(FileName)
         Else
-            dtEmergencySounds = CreateNewTable("Null")
+            dtEmergencySounds = ModEmergencySounds.CreateNewTable("Null")
             SaveSimpleDataTable(MainPath & "Emergency Sounds\EmergencySounds.txt", dtEmergencySounds)
         End If
         dvEmergencySounds = dtEmergencySounds.DefaultView
@@ -1544,6 +1544,7 @@ StatusFound:
         tmrDelay.Enabled = False
         CheckClientStatus(True, ucMain1.conFreeLicence)
         tmrCheckStatus.Enabled = True
+        AddHandler webClientSiren.DownloadStringCompleted, AddressOf webClientSiren_SUB
         If Not ucMain1.conFreeLicence Then
             Try
                 AddHandler webClientWebOrefAddress.DownloadStringCompleted, AddressOf WebOrefAddressLoaded

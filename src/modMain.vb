@@ -153,7 +153,7 @@ Module modMain
     ''' Modeless: the call returns at once. It reuses the default frmMsgBox instance, so a later
     ''' call replaces the shown text.
     ''' </summary>
-    Public Sub showMsg(ByVal Str As String, ByVal Lang As Byte, ByVal Title As String)
+    Public Sub showMsg(ByVal Str As String, Optional ByVal Lang As Byte = 0, Optional ByVal Title As String = "")
         If dtEvents IsNot Nothing Then
 
         End If

@@ -95,7 +95,7 @@ Public Class ucEmergency
         ' The new ID is the current row count, so with 4 rows the new row gets ID 4 and the name
         ' New_4.
         Dim NewID As Short = CShort(dtEmergencySounds.Rows.Count)
-        nR = NewDataRowEvent(dtEmergencySounds, NewID)
+        nR = ModEmergencySounds.NewDataRowEvent(dtEmergencySounds, NewID)
         nR.Item("AlarmName") = "New_" & NewID.ToString
         dtEmergencySounds.Rows.Add(nR)
         ' The row is committed before the rebind, so a cancelled edit still keeps it in memory,
@@ -231,7 +231,7 @@ Public Class ucEmergency
     End Sub
     Friend Sub Play_Emergency_Sound(ByVal SelIndex As Short)
         ' Nothing plays if no player has been created at index 2.
-        If Not bsp(2) Then Exit Sub
+        If bsp(2) Is Nothing Then Exit Sub
         ' playback
         If SelIndex >= 0 And dtEmergencySounds.Rows.Count > 0 And _
             SelIndex <= dtEmergencySounds.Rows.Count - 1 Then

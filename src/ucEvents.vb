@@ -427,7 +427,7 @@ Public Class ucEvents
 
         If NewTableName = "" Then Exit Sub
         SaveFile = MainPath + "EventsTables\" & NewTableName & ".Events"
-        dtEvents = CreateNewTable(NewTableName)
+        dtEvents = modEvents.CreateNewTable(NewTableName)
         Save_Events_Table(SaveFile, dtEvents)
         prFileChanged = False
         RefreshBinding()

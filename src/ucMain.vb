@@ -926,7 +926,7 @@ Public Class ucMain
                         ' Playback restarts only when the file or folder changed or the player is
                         ' no longer playing. Repeated refreshes for the same event therefore do
                         ' not restart the clip.
-                        If Last_FileName_Or_DirName <> FileName_Or_DirName Or bsp(0).prBASS_ACTIVE <> enBassPlayerState.BASS_ACTIVE_PLAYING Then
+                        If Last_FileName_Or_DirName <> FileName_Or_DirName Or bsp(0).prBASS_ACTIVE <> Un4seen.Bass.BASSActive.BASS_ACTIVE_PLAYING Then
                             playList = True
                             If bsp(0).EndLoopsPlayed(playList) Then
                                 Last_FileName_Or_DirName = FileName_Or_DirName

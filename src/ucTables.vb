@@ -280,7 +280,7 @@ Public Class ucTables
         End If
         Dim myString As String = ""
         Dim myDataRow As DataRow
-        myDataRow = NewDataRowEvent(myString, pSettings.sel_Calendar_Type)
+        myDataRow = modEventsTables.NewDataRowEvent(myString, pSettings.sel_Calendar_Type)
         BindDataRowViewToForm(myDataRow)
         With frmEditTableProperties
             .IsOkExit = False
@@ -348,7 +348,7 @@ Public Class ucTables
 
             Case MsgBoxResult.No
                 Dim myTable As DataTable
-                myTable = CreateNewTable(myString)
+                myTable = modEvents.CreateNewTable(myString)
                 myTable.TableName = ConvertRowToTableName(myDataRow)
                 Save_Events_Table(MainPath & "EventsTables\" & myString & ".Events", myTable)
 

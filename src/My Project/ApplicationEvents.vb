@@ -1,0 +1,22 @@
+Namespace My
+    Partial Friend Class MyApplication
+        ''' <summary>
+        ''' Creates the program's shared parts before frmMain.New builds ucMain, which uses them.
+        ''' </summary>
+        Private Sub MyApplication_Startup(sender As Object, e As ApplicationServices.StartupEventArgs) Handles Me.Startup
+            pSettings = New cSettings
+            ReDim bsp(AudioState_Siren)
+            For i As Integer = 0 To bsp.Length - 1
+                bsp(i) = New cBassPlayer
+            Next
+            ReDim ucRelaysPro1(31, 0)
+            ReDim ucPackage1(7)
+            ReDim cIaWeb1(cIaWebCount - 1)
+            All_BackColor = Color.White
+            Sel_Back_Color = Color.LightSkyBlue
+            sel_Fore_Color = Color.Black
+            Shabat_Chag_BackColor = Color.LightYellow
+            Shabat_Chag_ForeColor = Color.DarkRed
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,99 @@
+' Stand-in for the serial-port relay-controller library (namespace Proj_Get_IA_Data, class
+' cGet_IA_Data, and GetRelaysCount for its model names). Nothing connects anywhere: the outputs
+' are kept, each change is written as one line to standard output ("IA serial: 1100..."), and the
+' inputs are read from RelayInputs.txt in the program folder when it exists (all off otherwise).
+' prModel and the channel count follow the relay count the code writes (8 until the first write).
+Namespace Proj_Get_IA_Data
+
+    Public Module IA_Models
+
+        ''' <summary>
+        ''' The relay count in a model name: the number after its last "-", e.g. "IA-16" gives 16.
+        ''' A name without one gives 0.
+        ''' </summary>
+        Public Function GetRelaysCount(Model As String) As Short
+            If Model Is Nothing Then Return 0
+            Dim Digits As String = Model.Substring(Model.LastIndexOf("-"c) + 1)
+            Dim Count As Short
+            If Short.TryParse(Digits, Count) AndAlso Count > 0 Then Return Count
+            Return 0
+        End Function
+
+    End Module
+
+    Public Class cGet_IA_Data
+
+        ''' <summary>
+        ''' A message for the status line, with whether it is an error and the controller index.
+        ''' </summary>
+        Public Event ErrMsg(txt As String, isError As Boolean, rcIndex As Short)
+
+        Private Outputs(7) As Boolean
+        Private LastLine As String = Nothing
+        Private myStatus As Boolean = False
+
+        ''' <summary>
+        ''' True once a write reached the controller.
+        ''' </summary>
+        Public ReadOnly Property prStatus As Boolean
+            Get
+                Return myStatus
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The model by its relay count, e.g. "IA-8"; GetRelaysCount reads the count back.
+        ''' </summary>
+        Public ReadOnly Property prModel As String
+            Get
+                Return "IA-" & Outputs.Length.ToString
+            End Get
+        End Property
+
+        Public ReadOnly Property prSerialCode As String
+            Get
+                Return "STAND-IN"
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Sets every relay; the array's length is the relay count.
+        ''' </summary>
+        Public Sub SetRelaysState(Values() As Boolean)
+            If Values Is Nothing Then Return
+            If Values.Length > 0 AndAlso Values.Length <> Outputs.Length Then ReDim Outputs(Values.Length - 1)
+            For i As Integer = 0 To Outputs.Length - 1
+                Outputs(i) = i < Values.Length AndAlso Values(i)
+            Next
+            myStatus = True
+            Show()
+        End Sub
+
+        ''' <summary>
+        ''' Switches every relay on (True) or off (False).
+        ''' </summary>
+        Public Sub Reset(Value As Boolean)
+            For i As Integer = 0 To Outputs.Length - 1
+                Outputs(i) = Value
+            Next
+            myStatus = True
+            Show()
+        End Sub
+
+        Public ReadOnly Property prInputsArr As Boolean()
+            Get
+                Return ReadRelayInputs(Outputs.Length)
+            End Get
+        End Property
+
+        Private Sub Show()
+            Dim Line As String = "IA serial: " & BitsText(Outputs)
+            If Line <> LastLine Then
+                LastLine = Line
+                WriteStandInLine(Line)
+            End If
+        End Sub
+
+    End Class
+
+End Namespace
