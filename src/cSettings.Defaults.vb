@@ -25,7 +25,7 @@ Partial Public Class cSettings
         Is_Jewish = True
         Location = New Point(0, 0)
         LocationFileName = "Locations.txt"
-        ManuelFileName = "bell1.mp3"
+        ManuelFileName = "bell1.wav"
         OnJumper = OnJumper_Ignore
         WarningCounter = 0
         PackagesIndex = 0
@@ -60,7 +60,7 @@ Partial Public Class cSettings
         MailAddress = ""
         PhoneNum = ""
         Comments = ""
-        AlarmSoundFileName = "bell1.mp3"
+        AlarmSoundFileName = "siren.wav"
         AlarmAreaName = ""
         AlarmTestAddress = ""
         AlarmYishuv = ""

@@ -1,11 +1,17 @@
 Namespace My
     Partial Friend Class MyApplication
-        ''' <summary>
-        ''' Creates the program's shared parts before frmMain.New builds ucMain, which uses them.
-        ''' </summary>
         Private Sub MyApplication_Startup(sender As Object, e As ApplicationServices.StartupEventArgs) Handles Me.Startup
+            CreateParts()
+        End Sub
+
+        ''' <summary>
+        ''' Creates the program's shared parts before frmMain.New builds ucMain, which uses them:
+        ''' the settings, one player for each audio state, the relay and package buttons, the
+        ''' relay controllers and the colours.
+        ''' </summary>
+        Friend Shared Sub CreateParts()
             pSettings = New cSettings
-            ReDim bsp(AudioState_Siren)
+            ReDim bsp(AudioStateEnum.Siren)
             For i As Integer = 0 To bsp.Length - 1
                 bsp(i) = New cBassPlayer
             Next

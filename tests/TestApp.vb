@@ -1,0 +1,53 @@
+Imports System.Windows.Forms
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts the program once for the whole test run, as its Startup event and main window do: the
+''' shared parts, then frmMain loaded from the program folder (the test output folder). A timer
+''' answers every dialog the program opens with Cancel, as a user would close it, and keeps the
+''' dialog's title and text in Dialogs, so that no test waits on a modal window. The customer is
+''' one who has sent the offer-licence form; the licence client still answers unregistered.
+''' </summary>
+Friend Module TestApp
+    Friend ReadOnly Dialogs As New List(Of String)
+    Private WithEvents Closer As Timer
+
+    Friend ReadOnly Property Folder As String
+        Get
+            Return IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location) & "\"
+        End Get
+    End Property
+
+    Friend Function Main() As frmMain
+        If Closer Is Nothing Then
+            LanneLor.My.MyApplication.CreateParts()
+            ' A customer who has already sent the offer-licence form: closing it again goes on.
+            MainPath = Folder
+            pSettings.Request_Sended = True
+            pSettings.SaveSettings()
+            Closer = New Timer With {.Interval = 100, .Enabled = True}
+            LanneLor.My.MyProject.Forms.frmMain.Show()
+            Pump(1500)
+        End If
+        Return LanneLor.My.MyProject.Forms.frmMain
+    End Function
+
+    ''' <summary>Lets the program's timers and events run for a while.</summary>
+    Friend Sub Pump(ms As Integer)
+        Dim Until = Now.AddMilliseconds(ms)
+        Do While Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    Private Sub Closer_Tick(sender As Object, e As EventArgs) Handles Closer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If f.Modal Then
+                Dialogs.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                f.DialogResult = DialogResult.Cancel
+            End If
+        Next
+    End Sub
+End Module
