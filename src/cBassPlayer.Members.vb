@@ -15,9 +15,12 @@ Partial Public Class cBassPlayer
     ''' <summary>
     ''' False once a list that does not loop has played to its end, so a finished bell is not
     ''' started again inside the same event window; True otherwise. When playList is True the
-    ''' caller starts its new list now, so an earlier end is forgotten.
+    ''' caller starts its new list now, so an earlier end is forgotten. While Timer1 runs and the
+    ''' channel has stopped, the list is between two entries (Timer1 moves it on, or ends it at its
+    ''' last entry), so False too.
     ''' </summary>
     Public Function EndLoopsPlayed(ByVal playList As Boolean) As Boolean
+        If Timer1.Enabled AndAlso prBASS_ACTIVE = Un4seen.Bass.BASSActive.BASS_ACTIVE_STOPPED Then Return False
         If myListEnded AndAlso Not isLoop Then Return False
         If playList Then myListEnded = False
         Return True

@@ -478,7 +478,7 @@ Public Class frmHolidays
 
                     ' A file chosen elsewhere is copied into the Holidays folder so it appears in
                     ' the list. The table is still read from the chosen path.
-                    If Not f.DirectoryName = MainPath & "Holidays" Then
+                    If Not f.DirectoryName = IO.Path.GetFullPath(MainPath & "Holidays") Then
                         FileCopy(.FileName, MainPath & "Holidays\" & f.Name)
                     End If
 
@@ -507,8 +507,8 @@ Public Class frmHolidays
             .InitialDirectory = MainPath & "Holidays"
             If .ShowDialog = DialogResult.OK Then
                 Dim f As New FileInfo(.FileName)
-                ' The comparison is an exact string match on the full directory path.
-                If f.Directory.FullName <> .InitialDirectory Then
+                ' The full directory path is compared, with the initial one in its full form too.
+                If f.Directory.FullName <> IO.Path.GetFullPath(.InitialDirectory) Then
                     MsgBox("Save only in Holidays directory")
                     Exit Sub
                 End If
@@ -585,9 +585,10 @@ Public Class frmHolidays
         If strName.Trim = "" Then Exit Sub
 
         strName = strName & ".hol"
-        conFileName = strName
-
+        ' Asked before the name changes, so unsaved changes go to the file they belong to.
         Holidays_AlramAboutChange(conFileChanged)
+
+        conFileName = strName
 
         dtHolidaysNew = CreateNewHolidaysNewTable("Holidays")
 

@@ -1767,7 +1767,8 @@ StatusFound:
             ' e.Result throws, which marks the connection as lost and leaves the audio state
             ' unchanged.
             If e.Result.Contains(conAlarmAreaName) Then
-                conAudioState = AudioStateEnum.Siren
+                ' Entered once: setting the state again every poll would restart the siren clip.
+                If conAudioState <> AudioStateEnum.Siren Then conAudioState = AudioStateEnum.Siren
             Else
                 conAudioState = Last_Audio_State
             End If

@@ -386,7 +386,8 @@ Partial Public Class frmOptions
 
 
         Catch ex As Exception
-            pr.Kill()
+            ' Nothing started, so nothing to kill: the file's name and the reason are shown.
+            MsgBox(pr.StartInfo.FileName & vbNewLine & ex.Message)
 
         End Try
 
@@ -412,7 +413,8 @@ Partial Public Class frmOptions
 
 
         Catch ex As Exception
-            pr.Kill()
+            ' Nothing started, so nothing to kill: the file's name and the reason are shown.
+            MsgBox(pr.StartInfo.FileName & vbNewLine & ex.Message)
 
         End Try
 
@@ -476,10 +478,10 @@ Partial Public Class frmOptions
 #End Region
 
     Private Sub btnPlayAlarmSound_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlaySiren.Click
-        Play_Or_Stop_Sub(myPlay_Or_Stop, btnPlaySiren.Name)
         ' This writes the backing field directly, not prPlay_Or_Stop, so btnUserAlarm's image does
-        ' not change here. Play_Or_Stop_Sub receives the state from before the toggle.
+        ' not change here. Play_Or_Stop_Sub receives the toggled state: the first click plays.
         myPlay_Or_Stop = Not myPlay_Or_Stop
+        Play_Or_Stop_Sub(myPlay_Or_Stop, btnPlaySiren.Name)
     End Sub
 
 

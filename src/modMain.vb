@@ -196,6 +196,9 @@ Module modMain
     ''' Blocks until the dialog closes. The result comes from prExitOK on the shared form instance.
     ''' </summary>
     Public Function showMsgOkCancel(ByVal Str As String, ByVal Lang As Byte, ByVal Title As String) As Boolean
+        ' A message of showMsg may still be up in the shared window, and a form already shown
+        ' cannot be shown modally: it is closed, so that a fresh window asks.
+        My.Forms.frmMsgBox.Close()
         Dim frm As frmMsgBox = My.Forms.frmMsgBox
         With frm
             .btnCancel.Visible = True

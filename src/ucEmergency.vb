@@ -224,6 +224,8 @@ Public Class ucEmergency
         Emergency_Sound_Sub(SelRowIndex)
     End Sub
     Friend Sub Emergency_Sound_Sub(ByVal Index As Short)
+        ' The last timer tick restores this state, as after PlayAlarm.
+        frmMain.LastFrmMainState = frmMain.conState
         PlayPause = True
         LoopCounter = 0
         Play_Emergency_Sound(SelRowIndex)

@@ -663,6 +663,9 @@ Public Class ucEvents
         End If
 
         drv.EndEdit()
+        ' Under Mono the view reports the new row to the grid twice (at AddNew and at EndEdit);
+        ' accepting it here, as Sub_EditEvent does next, rebinds the grid to the view's rows.
+        dtEvents.AcceptChanges()
 
         SignRow(NewID)
         prFileChanged = True

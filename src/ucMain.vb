@@ -930,6 +930,7 @@ Public Class ucMain
                             playList = True
                             If bsp(0).EndLoopsPlayed(playList) Then
                                 Last_FileName_Or_DirName = FileName_Or_DirName
+                                If frmMain.conState = AlarmsState.Real_Time Then WriteProtocolRow(conCivilDate, FileName_Or_DirName, "", DvEvents(FirstEnableEvent).Item("EventText").ToString)
                                 bsp(0).prEvent_Type = Event_Type
                                 Select Case Event_Type
                                     Case enEvent_Type.Emergency

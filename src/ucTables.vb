@@ -255,9 +255,10 @@ Public Class ucTables
             Kill(MainPath + "EventsTables\" + DvEventsTables(SelRowIndex)("Name") + ".Events")
             RefreshDtEventsTables(Hyear)
             RefreshBinding()
-            ' The selection moves up one row, or clears from the first row, only when more than
-            ' one table remains. Otherwise SelRowIndex keeps its previous value.
-            If DvEventsTables.Count > 1 Then
+            ' The selection moves up one row, or clears from the first row, whenever a table
+            ' remains, so that no stale index still names the deleted table's events (Real time
+            ' then reloads the table for the date). With none left SelRowIndex keeps its value.
+            If DvEventsTables.Count > 0 Then
                 If SelRowIndex > 0 Then
                     conSelRowIndex = CShort(conSelRowIndex - 1)
                 Else

@@ -18,6 +18,10 @@ Namespace My
             ReDim ucRelaysPro1(31, 0)
             ReDim ucPackage1(7)
             ReDim cIaWeb1(cIaWebCount - 1)
+            ' Refresh_PrivateEvents reads the jumper of cIaWeb1(0) whatever the controller kind.
+            For i As Integer = 0 To cIaWeb1.Length - 1
+                cIaWeb1(i) = New clsIAHAL.cIaWeb
+            Next
             All_BackColor = Color.White
             Sel_Back_Color = Color.LightSkyBlue
             sel_Fore_Color = Color.Black
