@@ -5,42 +5,6 @@ Imports Un4seen.Bass
 ''' <summary>J10 emergency messages, J15 holidays, J16 siren, through the program's own buttons and dialogs.</summary>
 Public Class AlarmTests
 
-    ''' <summary>
-    ''' Answers the program's next modal dialogs in order, one step each; one beyond the steps gets
-    ''' Cancel. TestApp's closer is paused meanwhile, so that it cannot cancel a dialog first.
-    ''' </summary>
-    Private Class Answerer
-        Implements IDisposable
-        Private Shared ReadOnly Closer As Timer = DirectCast(GetType(TestApp).GetField("_Closer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Timer)
-        Private ReadOnly Steps As Queue(Of Action(Of Form))
-        Private WithEvents Tm As New Timer With {.Interval = 1}
-        Private Current As Form
-        Private Since As Date
-
-        Public Sub New(ParamArray s() As Action(Of Form))
-            Steps = New Queue(Of Action(Of Form))(s)
-            Closer.Stop()
-            Tm.Start()
-        End Sub
-
-        Private Sub Tm_Tick(sender As Object, e As EventArgs) Handles Tm.Tick
-            If Current IsNot Nothing AndAlso Current.Visible Then
-                If Now > Since.AddSeconds(5) Then Current.DialogResult = DialogResult.Cancel
-                Return
-            End If
-            Current = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
-            If Current Is Nothing Then Return
-            Since = Now
-            If Steps.Count > 0 Then Steps.Dequeue()(Current) Else Current.DialogResult = DialogResult.Cancel
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Tm.Stop()
-            Tm.Dispose()
-            Closer.Start()
-        End Sub
-    End Class
-
     Private Shared ReadOnly Yes As Action(Of Form) = Sub(d) d.DialogResult = DialogResult.Yes
 
     Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)

@@ -13,6 +13,49 @@ Friend Module TestApp
     Friend ReadOnly Dialogs As New List(Of String)
     Private WithEvents Closer As Timer
 
+    ' Answers the next modal dialogs in order, one step each, from the dialog's own message loop (so
+    ' a message box a step opens gets the next step); later ones are cancelled. TestApp's closer is
+    ' paused meanwhile: often overdue when a dialog opens, it would cancel it before any answer.
+    Friend Class Answerer
+        Implements IDisposable
+        Private ReadOnly Steps As Queue(Of Action(Of Form))
+        Private WithEvents Tm As New Timer With {.Interval = 1}
+        ' Dialogs being answered (the program's own are shown again and again, so until hidden).
+        Private ReadOnly Busy As New HashSet(Of Form)
+
+        Public Sub New(ParamArray s() As Action(Of Form))
+            Steps = New Queue(Of Action(Of Form))(s)
+            Closer.Stop()
+            Tm.Start()
+        End Sub
+
+        Private Sub Tm_Tick(sender As Object, e As EventArgs) Handles Tm.Tick
+            Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not Busy.Contains(x))
+            If f Is Nothing Then Return
+            Busy.Add(f)
+            Dim Done As EventHandler = Nothing
+            Done = Sub(x, a)
+                       If f.Visible Then Return
+                       RemoveHandler f.VisibleChanged, Done
+                       Busy.Remove(f)
+                   End Sub
+            AddHandler f.VisibleChanged, Done
+            If Steps.Count > 0 Then
+                Dim s = Steps.Dequeue()
+                f.BeginInvoke(Sub() s(f))
+            Else
+                Dialogs.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                f.DialogResult = DialogResult.Cancel
+            End If
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Tm.Stop()
+            Tm.Dispose()
+            Closer.Start()
+        End Sub
+    End Class
+
     Friend ReadOnly Property Folder As String
         Get
             Return IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location) & "\"
