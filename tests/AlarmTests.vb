@@ -7,10 +7,6 @@ Public Class AlarmTests
 
     Private Shared ReadOnly Yes As Action(Of Form) = Sub(d) d.DialogResult = DialogResult.Yes
 
-    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
-
     ''' <summary>Types the text into an input box or a file dialog and presses OK, Open or Save.</summary>
     Private Shared Function Typed(text As String) As Action(Of Form)
         Return Sub(d)
@@ -29,16 +25,6 @@ Public Class AlarmTests
         Loop
         Return Done()
     End Function
-
-    ''' <summary>A silent 8 kHz 16-bit mono WAV of the given length.</summary>
-    Private Shared Sub WriteWav(path As String, seconds As Double)
-        Dim n = CInt(16000 * seconds)
-        Using w As New BinaryWriter(File.Create(path))
-            w.Write("RIFF".ToCharArray) : w.Write(36 + n) : w.Write("WAVEfmt ".ToCharArray) : w.Write(16)
-            w.Write(&H10001) : w.Write(8000) : w.Write(16000) : w.Write(&H100002)
-            w.Write("data".ToCharArray) : w.Write(n) : w.Write(New Byte(n - 1) {})
-        End Using
-    End Sub
 
     ''' <summary>The emergency list as the start loads it.</summary>
     Private Shared Sub ReloadEmergencyList()

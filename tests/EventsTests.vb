@@ -9,10 +9,6 @@ Public Class EventsTests
         Return Sub(f) f.DialogResult = r
     End Function
 
-    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
-
     ' A file dialog (Open or Save) answered with this full path.
     Private Shared Function PickFile(path As String) As Action(Of Form)
         Return Sub(f)

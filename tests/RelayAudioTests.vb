@@ -165,16 +165,6 @@ Public Class RelayAudioTests
         End Try
     End Sub
 
-    ''' <summary>A silent 16-bit mono 8000 Hz WAV of the given length.</summary>
-    Private Shared Sub WriteWav(FileName As String, Seconds As Double)
-        Dim Data = CInt(8000 * Seconds) * 2
-        Using w As New BinaryWriter(File.Create(FileName))
-            w.Write(Text.Encoding.ASCII.GetBytes("RIFF")) : w.Write(36 + Data) : w.Write(Text.Encoding.ASCII.GetBytes("WAVEfmt "))
-            w.Write(16) : w.Write(CShort(1)) : w.Write(CShort(1)) : w.Write(8000) : w.Write(16000) : w.Write(CShort(2)) : w.Write(CShort(16))
-            w.Write(Text.Encoding.ASCII.GetBytes("data")) : w.Write(Data) : w.Write(New Byte(Data - 1) {})
-        End Using
-    End Sub
-
     <Fact>
     Public Sub J12_MusicFolderLoopsItsFiles_SecondClickStops()
         Dim f = TestApp.Main()

@@ -76,6 +76,20 @@ Friend Module TestApp
         Return LanneLor.My.MyProject.Forms.frmMain
     End Function
 
+    Friend Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    ''' <summary>A silent 16-bit mono 8000 Hz WAV of the given length.</summary>
+    Friend Sub WriteWav(FileName As String, Seconds As Double)
+        Dim Data = CInt(8000 * Seconds) * 2
+        Using w As New IO.BinaryWriter(IO.File.Create(FileName))
+            w.Write(Text.Encoding.ASCII.GetBytes("RIFF")) : w.Write(36 + Data) : w.Write(Text.Encoding.ASCII.GetBytes("WAVEfmt "))
+            w.Write(16) : w.Write(CShort(1)) : w.Write(CShort(1)) : w.Write(8000) : w.Write(16000) : w.Write(CShort(2)) : w.Write(CShort(16))
+            w.Write(Text.Encoding.ASCII.GetBytes("data")) : w.Write(Data) : w.Write(New Byte(Data - 1) {})
+        End Using
+    End Sub
+
     ''' <summary>Lets the program's timers and events run for a while.</summary>
     Friend Sub Pump(ms As Integer)
         Dim Until = Now.AddMilliseconds(ms)
