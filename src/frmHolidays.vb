@@ -249,9 +249,10 @@ Public Class frmHolidays
         dtHolidaysNew.Rows.Add(NewRec)
         dtHolidaysNew.AcceptChanges()
         RefreshBinding()
-        ' SignRow finds the new row by Days in the sorted view and sets HolidaysIndex. The next
-        ' lines edit whichever row that index points to.
-        SignRow(NewRec("Days"))
+        ' The new row is selected by itself, not by its Days as SignRow does, since another range
+        ' may start on the same day. The next lines edit the row that HolidaysIndex points to.
+        dg1.CurrentCell = dg1.Item("Name", dvHolidaysNew.Cast(Of DataRowView).ToList.FindIndex(Function(r) r.Row Is NewRec))
+        conIndex = dg1.CurrentCell.RowIndex
 
         Dim EditMode As Boolean
 
@@ -297,6 +298,7 @@ Public Class frmHolidays
                 '-Update Recort, because User agree
                 BindDataRow_From_Form(Dv)
                 dtHolidaysNew.AcceptChanges()
+                dg1.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
                 conFileChanged = True
                 SignRow(Dv("Days"))
                 '----------------------------------------------
@@ -357,6 +359,9 @@ Public Class frmHolidays
     ''' </summary>
     Private Sub RefreshBinding()
         dvHolidaysNew = dtHolidaysNew.DefaultView
+        ' Under Mono, autosizing columns keep their headers' width (or throw while binding), so
+        ' they are sized once bound.
+        dg1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         dvHolidaysNew.Sort = "Days"
         dg1.DataSource = dvHolidaysNew
 
@@ -395,6 +400,7 @@ Public Class frmHolidays
         For i = 0 To dg1.Columns.Count - 1
             dg1.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next i
+        dg1.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
 
     End Sub
     ''' <summary>

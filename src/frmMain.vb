@@ -1762,15 +1762,19 @@ StatusFound:
         End Try
     End Sub
     Private Sub webClientSiren_SUB(ByVal sender As Object, ByVal e As System.Net.DownloadStringCompletedEventArgs)
+        Static FeedSiren As Boolean
         Try
             ' The area is matched as a substring anywhere in the response. If the download failed,
             ' e.Result throws, which marks the connection as lost and leaves the audio state
             ' unchanged.
             If e.Result.Contains(conAlarmAreaName) Then
                 ' Entered once: setting the state again every poll would restart the siren clip.
-                If conAudioState <> AudioStateEnum.Siren Then conAudioState = AudioStateEnum.Siren
-            Else
-                conAudioState = Last_Audio_State
+                If conAudioState <> AudioStateEnum.Siren Then conAudioState = AudioStateEnum.Siren : FeedSiren = True
+            ElseIf FeedSiren Then
+                ' Left once too, and only a siren the feed entered (not the Options preview):
+                ' setting a state again re-applies its outputs.
+                FeedSiren = False
+                If conAudioState = AudioStateEnum.Siren Then conAudioState = Last_Audio_State
             End If
             SirenInternetConnection = True
         Catch ex As Exception

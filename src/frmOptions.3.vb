@@ -657,6 +657,13 @@ Partial Public Class frmOptions
         ' The list index is shared by lstIpAddresses, cIaWeb1 and pSettings.IpAddress. All three
         ' refer to the same controller by position.
         Dim i As Short = lstIpAddresses.SelectedIndex
+        ' Right after IAHAL is chosen nothing is listed yet: the address is listed and selected as the
+        ' first controller, as when Options opens with IAHAL.
+        If i < 0 And lstIpAddresses.Items.Count = 0 Then
+            lstIpAddresses.Items.Add(txtIpAddress.Text)
+            lstIpAddresses.SelectedIndex = 0
+            i = 0
+        End If
 
         Dim dRc = frmMain.ucMain1.SetDataForRc(txtIpAddress.Text, i)
 

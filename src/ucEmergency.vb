@@ -118,17 +118,24 @@ Public Class ucEmergency
             If .IsOkExit Then
                 BindDataRow_From_Form(Dv)
                 dtEmergencySounds.AcceptChanges()
+                dgEmergency.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
                 SaveSimpleDataTable(MainPath & "Emergency Sounds\EmergencySounds.txt", dtEmergencySounds)
             End If
         End With
     End Sub
     Public Sub RefreshBinding()
+        ' Under Mono, autosizing columns keep their headers' width (or throw while binding), so
+        ' they are sized once bound; a grid binds again, dropping the settings below, when its
+        ' handle is created later.
+        dgEmergency.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
+        Call dgEmergency.Handle.ToInt32()
         ' DataView.Find in SignRow searches the sort key, so this sort must stay on AlarmName.
         dvEmergencySounds.Sort = "AlarmName"
         dgEmergency.DataSource = dvEmergencySounds
         dgEmergency.Columns.Item("ID").Visible = False
         setColumnsCaptions()
         dgEmergency.Font = New Font("arial", 11)
+        dgEmergency.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
     End Sub
     Private Sub SignRow(ByVal AlarmName As String)
         Dim SelIndex As Short = -1
@@ -153,7 +160,7 @@ Public Class ucEmergency
         End With
     End Sub
     Private Sub tsbEditEvent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbEditEvent.Click
-        If SelRowIndex >= 0 And dtEmergencySounds.Rows.Count > 0 Then
+        If SelRowIndex >= 0 And dtEmergencySounds.Rows.Count > 0 And SelRowIndex < dvEmergencySounds.Count Then
             EditEvent_Sub(dvEmergencySounds.Item(CInt(SelRowIndex)))
         End If
     End Sub

@@ -233,6 +233,12 @@ Public Class ucEvents
             Dim IgnoreCurrency As DataSourceUpdateMode = DataSourceUpdateMode.OnPropertyChanged
 
             With dgEvents
+                ' Under Mono, autosizing columns keep their headers' width (or throw while binding), so
+                ' they are sized once bound; a grid binds again, dropping the settings below, when its
+                ' handle is created later; and rows too low for their font and padding show no text.
+                .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
+                Call .Handle.ToInt32()
+                .RowTemplate.Height = .RowsDefaultCellStyle.Font.Height + .DefaultCellStyle.Padding.Vertical + 2
                 .DataSource = DvEvents
 
                 For Fixed_index As Short = 0 To .Columns.Count - 1
@@ -332,6 +338,7 @@ Public Class ucEvents
                     End With
 
             End Select
+            dgEvents.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
 
             dgEvents.ClearSelection()
 
@@ -713,6 +720,7 @@ Public Class ucEvents
                 BindDataRowView_From_Form(DvEvents.Item(SelRowIndex))
 
                 dtEvents.AcceptChanges()
+                dgEvents.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
                 Dim NewDv As DataView = DvEvents
 
                 If NewDv.Count > 0 Then

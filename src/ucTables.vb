@@ -354,6 +354,8 @@ Public Class ucTables
                 Save_Events_Table(MainPath & "EventsTables\" & myString & ".Events", myTable)
 
             Case MsgBoxResult.Cancel
+                ' The properties dialog has already saved the open table under the new name.
+                Kill(MainPath & "EventsTables\" & myString & ".Events")
                 Exit Sub
 
         End Select

@@ -45,6 +45,9 @@ Public Class AlarmTests
         Dim Count As cBassPlayer.NormalMessageEventHandler = Sub(s) Plays += 1
         AddHandler bsp(2).NormalMessage, Count
         Try
+            ' A message that sorts before Drill, so that Drill is the last row.
+            Dim r = ModEmergencySounds.NewDataRowEvent(dtEmergencySounds, dtEmergencySounds.Rows.Count)
+            r("AlarmName") = "Alarm" : dtEmergencySounds.Rows.Add(r)
             f.tsbEditState.PerformClick()
             Using a As New Answerer(Sub(d)
                                         Dim e = DirectCast(d, frmEditEmergencySoundEvent)
@@ -73,6 +76,10 @@ Public Class AlarmTests
                 uc.tsbDeleteEvent.PerformClick()
             End Using
             Assert.Empty(OpenEmergencySoundsTable(ListFile).Select("AlarmName = 'Drill'"))
+            ' No row is left at Drill's index: Edit opens nothing.
+            Dim n = Dialogs.Count
+            uc.tsbEditEvent.PerformClick()
+            Assert.Equal(n, Dialogs.Count)
         Finally
             RemoveHandler bsp(2).NormalMessage, Count
             File.WriteAllBytes(ListFile, Kept)
@@ -175,12 +182,13 @@ Public Class AlarmTests
                 Using a As New Answerer(Range(#3/4/2030#, #3/6/2030#, "Trip"))
                     h.tsbAdd.PerformClick()
                 End Using
-                Using a As New Answerer(Range(#3/4/2030#, #3/7/2030#, "Trip"))
+                Using a As New Answerer(Range(#3/4/2030#, #3/7/2030#, "Trip to the north and back"))
                     h.tsbEdit.PerformClick()
                 End Using
+                Assert.True(ShowsText(h.dg1("Name", 0)))
                 h.tsbSave.PerformClick()
                 Dim Saved = ImportSimpleDataTable(HolidayFile("t_hol_a"))
-                Assert.Equal("Trip", Saved.Rows.Cast(Of DataRow).Single()("Name"))
+                Assert.Equal("Trip to the north and back", Saved.Rows.Cast(Of DataRow).Single()("Name"))
                 Assert.Equal(4, Saved.Rows(0)("DaysDuration"))
                 ' The chosen file's days are holidays: 4 to 7 March, not the 8th.
                 Assert.True(Is_Holiday_New(CivilDate(2030, 3, 7, 0)))
@@ -191,6 +199,25 @@ Public Class AlarmTests
                 End Using
                 Assert.Equal(0, ImportSimpleDataTable(HolidayFile("t_hol_a")).Rows.Count)
                 Assert.False(Is_Holiday_New(CivilDate(2030, 3, 7, 0)))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J15_AddEditsItsNewRowBesideARangeStartingTheSameDay()
+        WithHolidays(
+            Sub(h)
+                Dim Opened As New List(Of String)
+                Dim Second As Action(Of Form) = Sub(d)
+                                                    Opened.Add(DirectCast(d, frmEditHolidayRecord).txtName.Text)
+                                                    Range(Today, Today, "Second")(d)
+                                                End Sub
+                Using a As New Answerer(Typed("t_hol_d"), Range(Today, Today, "First"), Second)
+                    h.tsbNew.PerformClick()
+                    h.tsbAdd.PerformClick()
+                    h.tsbAdd.PerformClick()
+                End Using
+                Assert.Equal({"New_1"}, Opened)
+                Assert.Equal({"First", "Second"}, dtHolidaysNew.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Name"))).OrderBy(Function(x) x))
             End Sub)
     End Sub
 
@@ -264,6 +291,15 @@ Public Class AlarmTests
             Assert.Equal(Before, f.conAudioState)
             Assert.False(LanneLor.My.MyProject.Forms.frmSiren.Visible)
             Assert.Equal(BASSActive.BASS_ACTIVE_STOPPED, CType(bsp(5).prBASS_ACTIVE, BASSActive))
+            ' Polls without the area leave a state they didn't set alone: the Options preview plays on.
+            Dim o = LanneLor.My.MyProject.Forms.frmOptions
+            o.Show()
+            o.Tc1.SelectedTab = o.tpAlarms
+            o.btnPlaySiren.PerformClick()
+            TestApp.Pump(2000)
+            Assert.Equal(CByte(AudioStateEnum.Siren), f.conAudioState)
+            o.btnPlaySiren.PerformClick()
+            o.Close()
         Finally
             f.conCheckWebState = "None"
             TestApp.Pump(1200)

@@ -130,6 +130,12 @@ Public Class EventsTests
                 ev.dgEvents.CurrentCell = ev.dgEvents("EventText", 0)
                 Click(ev.tsbPaste)
             End Using
+            ' The grid shows their texts under RefreshBinding's headers, its ID hidden.
+            Assert.False(ev.dgEvents.Columns("ID").Visible)
+            Assert.NotEqual("EventText", ev.dgEvents.Columns("EventText").HeaderText)
+            For Each c In {"EventText", "StartView", "Duration_Time", "AudioInfo"}
+                Assert.True(ShowsText(ev.dgEvents(c, 1)), c)
+            Next
             ' Sorted by start: the pasted copy, moved to 08:00, comes first; both keep the zones.
             Assert.Equal({"Bell B", "Bell A"}, Col(DvEvents, "EventText"))
             Assert.Equal(New TimeSpan(9, 15, 0), DvEvents(1)("Start"))
@@ -301,6 +307,12 @@ Public Class EventsTests
         Dim outside = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ev_j6imp.Events")
         Click(f.tsbEditState)
         Try
+            ' Add, then Cancel on "copy an existing table?": no table is made.
+            Using a As New Answerer(TableProps("ev_j6c", 0), Reply(DialogResult.Cancel))
+                Click(Tables.tsbAddTable)
+            End Using
+            Assert.False(File.Exists(TableFile("ev_j6c")))
+
             ' Add: name and properties, then No to "copy an existing table?": a new empty table, open.
             Using a As New Answerer(TableProps("ev_j6", 0), Reply(DialogResult.No))
                 Click(Tables.tsbAddTable)
@@ -343,7 +355,7 @@ Public Class EventsTests
             Assert.DoesNotContain("ev_j6b", Col(DvEventsTables, "Name"))
         Finally
             If File.Exists(outside) Then File.Delete(outside)
-            Restore(before, "ev_j6", "ev_j6b", "ev_j6imp")
+            Restore(before, "ev_j6", "ev_j6b", "ev_j6imp", "ev_j6c")
         End Try
     End Sub
 

@@ -131,18 +131,19 @@ Public Class OptionsTests
     <Fact>
     Public Sub ControllerAddressIsTestedAndAllRelaysSwitch()
         Dim f = TestApp.Main()
-        f.ucMain1.prControlKind = "IAHAL"
         Dim o = Open()
         Dim Outputs = Function() String.Concat(DirectCast(GetType(clsIAHAL.cIaWeb).GetField("Outputs",
             Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(cIaWeb1(0)), Boolean()).Select(Function(b) If(b, "1", "0")))
         Try
-            Assert.True(o.rbnKindIAHAL.Checked)
-            Assert.Equal(0, o.lstIpAddresses.SelectedIndex)
+            ' IAHAL chosen here, so nothing is listed yet: the address goes on the first controller.
+            Use(o, o.tpOthers, o.rbnKindIAHAL)
+            o.rbnKindIAHAL.Checked = True
             Use(o, o.tpOthers, o.btnTestIP)
             o.txtIpAddress.Text = "127.0.0.9"
             o.btnTestIP.PerformClick()
             Assert.Equal("127.0.0.9", pSettings.IpAddress(0))
             Assert.Equal("127.0.0.9", cIaWeb1(0).prIP)
+            Assert.Equal({"127.0.0.9"}, o.lstIpAddresses.Items.Cast(Of String))
             o.btnAllOn.PerformClick()
             Assert.DoesNotContain("0", Outputs())
             o.btnAllOff.PerformClick()
@@ -267,11 +268,11 @@ Public Class OptionsTests
     End Sub
 
     ''' <summary>
-    ''' None of the outside programs ships here: help stays silent, record and remote support
-    ''' give their message, cut music gets Shell's own error.
+    ''' Help stays silent and record gives its message (neither ships here); cut music and remote
+    ''' support start their stand-in, with no message.
     ''' </summary>
     <Fact>
-    Public Sub OutsideProgramsGiveTheCodesOwnAnswerWhenMissing()
+    Public Sub OutsideProgramsStartOrGiveTheCodesOwnAnswer()
         Dim f = TestApp.Main()
         Dim o = Open()
         Try
@@ -281,9 +282,10 @@ Public Class OptionsTests
             Assert.Equal(n, TestApp.Dialogs.Count)
             f.tsbRecord.PerformClick()
             Assert.Equal(n + 1, TestApp.Dialogs.Count)
-            Assert.Throws(Of FileNotFoundException)(Sub() f.tsbCutMusic.PerformClick())
+            f.tsbCutMusic.PerformClick()
+            TestApp.Pump(500)
             o.btnTeamViewer.PerformClick()
-            Assert.Equal(n + 2, TestApp.Dialogs.Count)
+            Assert.Equal(n + 1, TestApp.Dialogs.Count)
         Finally
             CloseForm(o)
         End Try

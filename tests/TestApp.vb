@@ -90,6 +90,14 @@ Friend Module TestApp
         End Using
     End Sub
 
+    ''' <summary>The cell is wide enough for its text, and high enough for its font inside its padding
+    ''' and border (Mono draws no text in a lower cell).</summary>
+    Friend Function ShowsText(c As DataGridViewCell) As Boolean
+        Dim s = c.InheritedStyle
+        Return c.Visible AndAlso c.Size.Width >= TextRenderer.MeasureText(CStr(c.FormattedValue), s.Font).Width AndAlso
+            c.Size.Height - s.Padding.Vertical - 2 >= s.Font.Height
+    End Function
+
     ''' <summary>Lets the program's timers and events run for a while.</summary>
     Friend Sub Pump(ms As Integer)
         Dim Until = Now.AddMilliseconds(ms)
