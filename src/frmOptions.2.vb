@@ -85,7 +85,8 @@ Partial Public Class frmOptions
         Try
             Dim updateMode As DataSourceUpdateMode = DataSourceUpdateMode.OnPropertyChanged
             With selDg
-
+                ' Under Mono a grid binds again when its handle is created, dropping the settings below.
+                Call .Handle.ToInt32()
                 .DataSource = dtAudioSources
 
                 For i As Int16 = 0 To .Columns.Count - 1
@@ -94,22 +95,9 @@ Partial Public Class frmOptions
                     .Columns(i).SortMode = DataGridViewColumnSortMode.Programmatic
                 Next
 
-                Dim Index As Short = 0
-
-                ' With no controller addresses listed, the first area set is used.
-                If Me.lstIpAddresses.Items.Count > 0 Then
-                    Index = Me.lstIpAddresses.SelectedIndex
-                Else
-                    Index = 0
-                End If
-
-                ' Area names for one relay controller are stored as a single string joined by
-                ' "!@!". The number of pieces decides how many relay columns get a header, width
-                ' and visibility.
-                Dim cArea() As String = Split(pSettings.Areas_Names(Index), "!@!")
-
+                ' The table's relay columns are "00" to "31" (modAudioSources.CreateNewTable).
                 .Columns("ID").Visible = False
-                For i As Int16 = 0 To cArea.Length - 1
+                For i As Int16 = 0 To 31
                     ' Relay columns are named by two-digit index ("00", "01", ...). A column is
                     ' shown only while its index is below the relay count, so a count of 8 shows
                     ' 00 to 07.
@@ -117,14 +105,14 @@ Partial Public Class frmOptions
                 Next
 
 
-                For i As Int16 = 0 To cArea.Length - 1
+                For i As Int16 = 0 To 31
                     .Columns(Format(i, "00")).HeaderText = Format(i, "00")
                 Next
 
                 .Columns("Name").Width = 100
                 .Columns("Volume").Width = 50
 
-                For i As Int16 = 0 To cArea.Length - 1
+                For i As Int16 = 0 To 31
                     .Columns(Format(i, "00")).Width = 25
                     .Columns(Format(i, "00")).HeaderCell.Style.Alignment = DataGridViewContentAlignment.TopCenter
 
@@ -132,10 +120,7 @@ Partial Public Class frmOptions
 
                 .Columns("Name").DisplayIndex = 0
                 .Columns("Volume").DisplayIndex = 1
-                ' The display-order loop always walks relay columns 00 to 95, so the grid is
-                ' assumed to carry 96 relay columns whatever the area count. A missing column
-                ' throws and ends the formatting.
-                For i As Int16 = 0 To 95
+                For i As Int16 = 0 To 31
                     .Columns(Format(i, "00")).DisplayIndex = i + 2
                 Next
 
@@ -358,8 +343,6 @@ Partial Public Class frmOptions
         ' pick the Name and Volume header texts.
         Me.conInterfaceLanguage = frmMain.ConInterfaceLanguage
 
-        ' This runs before lstIpAddresses is filled further down. On a first load the list is
-        ' empty, so the grid uses the area names at index 0.
         RefreshBinding()
 
 
@@ -475,8 +458,7 @@ Partial Public Class frmOptions
                 txtIpAddress.Text = cIaWeb1(0).prIP
                 With lstIpAddresses
                     .Items.Clear()
-                    ' Only the first controller address is listed. Selecting it makes SetDG use
-                    ' area set 0 on the next refresh.
+                    ' Only the first controller address is listed.
                     For i As Int16 = 0 To 0
                         .Items.Add(cIaWeb1(i).prIP)
                     Next

@@ -29,6 +29,9 @@ Partial Public Class frmOptions
 
                 Case rbnAudioSources.Name
                     Tc1.SelectedTab = tpAudioSources
+                    ' Under Mono the grid shows its scroll bars while painting, and places them only in a layout.
+                    dgAudioSourceEnable.Refresh()
+                    dgAudioSourceEnable.PerformLayout()
 
             End Select
         End If

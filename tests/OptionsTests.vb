@@ -92,6 +92,39 @@ Public Class OptionsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' With the Setting.txt of a first start (no relay names) and 24 relays, the routing grid is
+    ''' formatted to its end, and keeps it once its tab is shown.
+    ''' </summary>
+    <Fact>
+    Public Sub AudioSourcesGridIsFormattedOnAFirstStart()
+        Dim f = TestApp.Main()
+        Dim Old = New With {pSettings.Areas_Names, f.ucMain1.prRelaysCount}
+        pSettings.Areas_Names = ""
+        f.ucMain1.prRelaysCount = 24
+        Dim o = Open()
+        Try
+            o.rbnAudioSources.Checked = True
+            TestApp.Pump(100)
+            With o.dgAudioSourceEnable
+                Assert.False(.Columns("ID").Visible)
+                Assert.False(.RowHeadersVisible)
+                Assert.Equal("מקור" & vbCrLf & "השמע", .Columns("Name").HeaderText)
+                Assert.Equal(0, .Columns("Name").DisplayIndex)
+                Assert.Equal(Enumerable.Range(0, 32).Select(Function(i) i < 24),
+                             Enumerable.Range(0, 32).Select(Function(i) .Columns(Format(i, "00")).Visible))
+                Assert.Equal(25, .Columns("31").Width)
+                ' The horizontal scroll bar lies along the grid's bottom.
+                Assert.Equal(.ClientSize.Height - 1, .Controls.OfType(Of HScrollBar).Single.Bottom)
+            End With
+        Finally
+            CloseForm(o)
+            pSettings.Areas_Names = Old.Areas_Names
+            f.ucMain1.prRelaysCount = Old.prRelaysCount
+            pSettings.SaveSettings()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SirenAndManualAlarmPreviewsPlayOnFirstClickAndStopOnSecond()
         Dim f = TestApp.Main()
