@@ -6,15 +6,12 @@
 Namespace clsAdamControler
 
     Public Class cAdam
+        Inherits StandInRelays
 
         ''' <summary>
         ''' A message for the status line, with whether it is an error and the controller index.
         ''' </summary>
         Public Event Msg(txt As String, isError As Boolean, rcIndex As Short)
-
-        Private Outputs(7) As Boolean
-        Private LastLine As String = Nothing
-        Private myStatus As Boolean = False
 
         Public Property prIP As String = ""
         Public Property prRcIndex As Short = 0
@@ -52,24 +49,7 @@ Namespace clsAdamControler
         ''' Sets every output; the array's length is the relay count.
         ''' </summary>
         Public Sub Set_Values(Values() As Boolean)
-            If Values Is Nothing Then Return
-            If Values.Length > 0 AndAlso Values.Length <> Outputs.Length Then ReDim Outputs(Values.Length - 1)
-            For i As Integer = 0 To Outputs.Length - 1
-                Outputs(i) = i < Values.Length AndAlso Values(i)
-            Next
-            myStatus = True
-            Show()
-        End Sub
-
-        ''' <summary>
-        ''' Switches every output on (True) or off (False).
-        ''' </summary>
-        Public Sub Reset(Value As Boolean)
-            For i As Integer = 0 To Outputs.Length - 1
-                Outputs(i) = Value
-            Next
-            myStatus = True
-            Show()
+            SetOutputs(Values)
         End Sub
 
         Public ReadOnly Property prInputArr As Boolean()
@@ -78,13 +58,11 @@ Namespace clsAdamControler
             End Get
         End Property
 
-        Private Sub Show()
-            Dim Line As String = "ADAM " & If(prIP = "", "(no address)", prIP) & ": " & BitsText(Outputs)
-            If Line <> LastLine Then
-                LastLine = Line
-                WriteStandInLine(Line)
-            End If
-        End Sub
+        Protected Overrides ReadOnly Property LineName As String
+            Get
+                Return "ADAM " & If(prIP = "", "(no address)", prIP)
+            End Get
+        End Property
 
     End Class
 

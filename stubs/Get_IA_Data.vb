@@ -22,15 +22,12 @@ Namespace Proj_Get_IA_Data
     End Module
 
     Public Class cGet_IA_Data
+        Inherits StandInRelays
 
         ''' <summary>
         ''' A message for the status line, with whether it is an error and the controller index.
         ''' </summary>
         Public Event ErrMsg(txt As String, isError As Boolean, rcIndex As Short)
-
-        Private Outputs(7) As Boolean
-        Private LastLine As String = Nothing
-        Private myStatus As Boolean = False
 
         ''' <summary>
         ''' True once a write reached the controller.
@@ -60,24 +57,7 @@ Namespace Proj_Get_IA_Data
         ''' Sets every relay; the array's length is the relay count.
         ''' </summary>
         Public Sub SetRelaysState(Values() As Boolean)
-            If Values Is Nothing Then Return
-            If Values.Length > 0 AndAlso Values.Length <> Outputs.Length Then ReDim Outputs(Values.Length - 1)
-            For i As Integer = 0 To Outputs.Length - 1
-                Outputs(i) = i < Values.Length AndAlso Values(i)
-            Next
-            myStatus = True
-            Show()
-        End Sub
-
-        ''' <summary>
-        ''' Switches every relay on (True) or off (False).
-        ''' </summary>
-        Public Sub Reset(Value As Boolean)
-            For i As Integer = 0 To Outputs.Length - 1
-                Outputs(i) = Value
-            Next
-            myStatus = True
-            Show()
+            SetOutputs(Values)
         End Sub
 
         Public ReadOnly Property prInputsArr As Boolean()
@@ -86,13 +66,11 @@ Namespace Proj_Get_IA_Data
             End Get
         End Property
 
-        Private Sub Show()
-            Dim Line As String = "IA serial: " & BitsText(Outputs)
-            If Line <> LastLine Then
-                LastLine = Line
-                WriteStandInLine(Line)
-            End If
-        End Sub
+        Protected Overrides ReadOnly Property LineName As String
+            Get
+                Return "IA serial"
+            End Get
+        End Property
 
     End Class
 

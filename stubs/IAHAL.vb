@@ -6,16 +6,13 @@
 Namespace clsIAHAL
 
     Public Class cIaWeb
+        Inherits StandInRelays
         Implements IDisposable
 
         ''' <summary>
         ''' A message for the status line, with whether it is an error and the controller index.
         ''' </summary>
         Public Event ErrMsg(txt As String, isError As Boolean, rcIndex As Short)
-
-        Private Outputs(7) As Boolean
-        Private LastLine As String = Nothing
-        Private myStatus As Boolean = False
 
         Public Property prActiv As Boolean = True
         Public Property prIP As String = ""
@@ -75,37 +72,19 @@ Namespace clsIAHAL
         ''' </summary>
         Public Sub WriteOutputs(Values() As Boolean, Activ As Boolean)
             If Not Activ OrElse Values Is Nothing Then Return
-            If Values.Length > 0 AndAlso Values.Length <> Outputs.Length Then ReDim Outputs(Values.Length - 1)
-            For i As Integer = 0 To Outputs.Length - 1
-                Outputs(i) = i < Values.Length AndAlso Values(i)
-            Next
-            myStatus = True
             prErrCount = 0
-            Show()
-        End Sub
-
-        ''' <summary>
-        ''' Switches every output on (True) or off (False).
-        ''' </summary>
-        Public Sub Reset(Value As Boolean)
-            For i As Integer = 0 To Outputs.Length - 1
-                Outputs(i) = Value
-            Next
-            myStatus = True
-            Show()
+            SetOutputs(Values)
         End Sub
 
         Public Function ReadInputs() As Boolean()
             Return ReadRelayInputs(Outputs.Length)
         End Function
 
-        Private Sub Show()
-            Dim Line As String = "IAHAL " & If(prIP = "", "(no address)", prIP) & ": " & BitsText(Outputs)
-            If Line <> LastLine Then
-                LastLine = Line
-                WriteStandInLine(Line)
-            End If
-        End Sub
+        Protected Overrides ReadOnly Property LineName As String
+            Get
+                Return "IAHAL " & If(prIP = "", "(no address)", prIP)
+            End Get
+        End Property
 
         Public Sub Dispose() Implements IDisposable.Dispose
             myStatus = False

@@ -52,3 +52,52 @@ Friend Module StandInCommon
     End Sub
 
 End Module
+
+''' <summary>
+''' The outputs of a relay controller stand-in (not itself a stand-in): kept, 8 until the first write,
+''' and each change written as one line, e.g. "IAHAL 127.0.0.1: 1100".
+''' </summary>
+Public MustInherit Class StandInRelays
+
+    Protected Outputs(7) As Boolean
+    Protected myStatus As Boolean = False
+    Private LastLine As String = Nothing
+
+    ''' <summary>
+    ''' What the output line starts with, e.g. "IAHAL 127.0.0.1".
+    ''' </summary>
+    Protected MustOverride ReadOnly Property LineName As String
+
+    ''' <summary>
+    ''' Sets every output; the array's length is the relay count.
+    ''' </summary>
+    Protected Sub SetOutputs(Values() As Boolean)
+        If Values Is Nothing Then Return
+        If Values.Length > 0 AndAlso Values.Length <> Outputs.Length Then ReDim Outputs(Values.Length - 1)
+        For i As Integer = 0 To Outputs.Length - 1
+            Outputs(i) = i < Values.Length AndAlso Values(i)
+        Next
+        myStatus = True
+        Show()
+    End Sub
+
+    ''' <summary>
+    ''' Switches every output on (True) or off (False).
+    ''' </summary>
+    Public Sub Reset(Value As Boolean)
+        For i As Integer = 0 To Outputs.Length - 1
+            Outputs(i) = Value
+        Next
+        myStatus = True
+        Show()
+    End Sub
+
+    Private Sub Show()
+        Dim Line As String = LineName & ": " & BitsText(Outputs)
+        If Line <> LastLine Then
+            LastLine = Line
+            WriteStandInLine(Line)
+        End If
+    End Sub
+
+End Class
