@@ -18,14 +18,6 @@ Public Class AlarmTests
                End Sub
     End Function
 
-    Private Shared Function Wait(Done As Func(Of Boolean), ms As Integer) As Boolean
-        Dim Until = Now.AddMilliseconds(ms)
-        Do Until Done() OrElse Now > Until
-            TestApp.Pump(50)
-        Loop
-        Return Done()
-    End Function
-
     ''' <summary>The emergency list as the start loads it.</summary>
     Private Shared Sub ReloadEmergencyList()
         dtEmergencySounds = OpenEmergencySoundsTable(MainPath & "Emergency Sounds\EmergencySounds.txt")

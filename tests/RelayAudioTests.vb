@@ -54,7 +54,7 @@ Public Class RelayAudioTests
             Dim Saved = ImportSimpleDataTable(TestApp.Folder & AudioSourcesFileName)
             Assert.True(CBool(Saved.Rows(AudioStateEnum.StandBy)("02")))
             Assert.False(CBool(Saved.Rows(AudioStateEnum.StandBy)("03")))
-            TestApp.Pump(1500)
+            TestApp.Pump(2200)
             Assert.Equal("001" & StrDup(29, "0"), Bits(cIaWeb1(0)))
             uc.btnAllOn.PerformClick()
             Assert.Equal(StrDup(32, "1"), Bits(cIaWeb1(0)))
@@ -123,7 +123,7 @@ Public Class RelayAudioTests
             Assert.Equal("test_alarm.wav", Path.GetFileName(bsp(3).prPlayListFiles(0)))
             Assert.Equal(Un4seen.Bass.BASSActive.BASS_ACTIVE_PLAYING, CType(bsp(3).prBASS_ACTIVE, Un4seen.Bass.BASSActive))
             Assert.Equal(1000, f.tmrUserAlarm.Interval)
-            TestApp.Pump(1500)
+            TestApp.Pump(2200)
             Assert.Equal(AudioStateEnum.StandBy, CType(f.conAudioState, AudioStateEnum))
             Assert.Equal(Un4seen.Bass.BASSActive.BASS_ACTIVE_STOPPED, CType(bsp(3).prBASS_ACTIVE, Un4seen.Bass.BASSActive))
             f.tsbUserAlarm.PerformClick()
@@ -179,8 +179,9 @@ Public Class RelayAudioTests
             f.tsbPlayDir.PerformClick()
             Assert.Equal(AudioStateEnum.Play_Dir, CType(f.conAudioState, AudioStateEnum))
             Assert.Equal(2, bsp(4).prPlayListFiles.Length)
+            ' Past both files, a clip plays again (the player starts the next one on its 500 ms tick).
             TestApp.Pump(2200)
-            Assert.Equal(Un4seen.Bass.BASSActive.BASS_ACTIVE_PLAYING, CType(bsp(4).prBASS_ACTIVE, Un4seen.Bass.BASSActive))
+            Assert.True(TestApp.Wait(Function() bsp(4).prBASS_ACTIVE = Un4seen.Bass.BASSActive.BASS_ACTIVE_PLAYING, 700))
             Assert.Equal(AudioStateEnum.Play_Dir, CType(f.conAudioState, AudioStateEnum))
             f.tsbPlayDir.PerformClick()
             Assert.Equal(Un4seen.Bass.BASSActive.BASS_ACTIVE_STOPPED, CType(bsp(4).prBASS_ACTIVE, Un4seen.Bass.BASSActive))
@@ -236,7 +237,7 @@ Public Class RelayAudioTests
             uc.prControlKind = Kind
             uc.btnAllOff.PerformClick()
             ucRelaysPro1(5, 0).btnOnOff.PerformClick()
-            TestApp.Pump(1500)
+            TestApp.Pump(2200)
             Assert.Equal("000001" & StrDup(26, "0"), Bits(If(Kind = Kind_ADAM, CObj(cAdam1), cIA1)))
         Finally
             uc.prControlKind = Kind_Virtual

@@ -107,6 +107,15 @@ Friend Module TestApp
         Loop
     End Sub
 
+    ''' <summary>Lets the program run until Done holds, for ms at most; says whether it holds.</summary>
+    Friend Function Wait(Done As Func(Of Boolean), ms As Integer) As Boolean
+        Dim Until = Now.AddMilliseconds(ms)
+        Do Until Done() OrElse Now > Until
+            Pump(50)
+        Loop
+        Return Done()
+    End Function
+
     Private Sub Closer_Tick(sender As Object, e As EventArgs) Handles Closer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             If f.Modal Then
