@@ -201,6 +201,8 @@ Public Class cBassPlayer
                             R.Item(col_Enable) = False
                         Else
                             R.Item(col_Enable) = True
+                            ' The stream was only a test; Play opens its own.
+                            Bass.BASS_StreamFree(AudioFile)
                         End If
                     End If
                     R = Nothing
@@ -456,6 +458,8 @@ Public Class cBassPlayer
                     If myMicOnOff Then
                         If Not bErr Then ErrorReport("SetMicVolume", "BASS_RecordSetDevice")
                     End If
+                    ' The device is ready now, so the input is set once more.
+                    Bass.BASS_RecordSetInput(myMicIndex, If(myMicOnOff, BASSInput.BASS_INPUT_ON, BASSInput.BASS_INPUT_OFF), myMicVolume)
                 Case 20
                     If myMicOnOff Then
                         ErrorReport("SetMicVolume", "This device has a problem." & vbNewLine & "Try another microphone!")
@@ -561,9 +565,9 @@ Public Class cBassPlayer
 
             If dtPlayList.Rows.Count = 0 Then Return
 
-            ' A disabled entry returns without touching the timer. If the timer is running, the
-            ' next tick finds the channel stopped and moves on to the following entry.
-            If dtPlayList.Rows.Item(prAudioFilesIndex).Item(col_Enable) = False Then Return
+            ' A disabled entry returns with the timer on, so its next tick finds the channel
+            ' stopped and moves on to the following entry.
+            If dtPlayList.Rows.Item(prAudioFilesIndex).Item(col_Enable) = False Then Timer1.Enabled = True : Return
 
             Filename = dtPlayList.Rows.Item(prAudioFilesIndex).Item(col_Filename)
             Dim MyFileInfo As IO.FileInfo = New IO.FileInfo(Filename)
@@ -588,12 +592,13 @@ Public Class cBassPlayer
                 Dim MyBassErr As Integer = Bass.BASS_ErrorGetCode()
                 If Not bErr Then ' Problem playback of selected device
                     Select Case MyBassErr
-                        ' A lost buffer is handled by restarting BASS on the chosen device and
-                        ' trying once more. The +1 skips BASS device 0, which is the no-sound
-                        ' device.
+                        ' A lost buffer is handled by restarting BASS on the chosen device,
+                        ' opening the file again (the restart freed its stream) and trying once
+                        ' more. The +1 skips BASS device 0, which is the no-sound device.
                         Case BASSError.BASS_ERROR_BUFLOST
                             Bass.BASS_Free()
                             bErr = Bass.BASS_Init(myDeviceIndex + 1, 44100, BASSInit.BASS_DEVICE_DEFAULT, prWinInt)
+                            OpenMediaFile(Filename)
                             bErr = Bass.BASS_ChannelPlay(stream, False)
 
                         Case Else
@@ -954,7 +959,8 @@ Public Class cBassPlayer
         Dim xCounter As Short = -1
         ' Only BASS devices 1 to 5 are scanned; device 0 is the no-sound device. Disabled devices
         ' are not listed, and myHasEnableAudioDevice is True only if at least one enabled device
-        ' was found.
+        ' was found. The list starts empty, so devices gone since the last scan leave it.
+        DevArr = Nothing
         For a = 1 To 5
             If Bass.BASS_GetDeviceInfo(a, info) Then
                 If info.IsEnabled Then

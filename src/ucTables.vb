@@ -113,9 +113,8 @@ Public Class ucTables
             .Columns("Period_String").Visible = True
             .Columns("DayEnd").Visible = False
             .Columns("MonthNameEnd").Visible = False
-            ' This hides CalendarType again each time the columns are set up. conIsJewish must be
-            ' applied after a rebind for that column to show.
-            .Columns("CalendarType").Visible = False
+            ' CalendarType shows in the Jewish calendar mode, as conIsJewish sets it.
+            .Columns("CalendarType").Visible = myIsJewish
             .Columns("Priority").Visible = True
             .Columns("Enable").Visible = True
             .Columns("Day_a_Month_Start_Calc").Visible = False
@@ -255,15 +254,19 @@ Public Class ucTables
             Kill(MainPath + "EventsTables\" + DvEventsTables(SelRowIndex)("Name") + ".Events")
             RefreshDtEventsTables(Hyear)
             RefreshBinding()
-            ' The selection moves up one row, or clears from the first row, whenever a table
-            ' remains, so that no stale index still names the deleted table's events (Real time
-            ' then reloads the table for the date). With none left SelRowIndex keeps its value.
+            ' The selection moves up one row, or stays on the first row, whenever a table
+            ' remains; either way Table_Changed takes the events panel off the deleted table's
+            ' file, so that no later save writes it back. With none left the panel gets the
+            ' no-table name.
             If DvEventsTables.Count > 0 Then
                 If SelRowIndex > 0 Then
                     conSelRowIndex = CShort(conSelRowIndex - 1)
                 Else
-                    conSelRowIndex = -1
+                    conSelRowIndex = 0
                 End If
+            Else
+                conSelRowIndex = -1
+                RaiseEvent Table_Changed("No_File_Found.Events")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -394,29 +397,30 @@ Public Class ucTables
         End Set
     End Property
     Private Sub tsbImport_Click(sender As System.Object, e As System.EventArgs) Handles tsbImport.Click
-        Dim myOpenFileDialog As New System.Windows.Forms.OpenFileDialog()
-        With myOpenFileDialog
-            .FileName = ""
-            .Filter = "Events Files (*.Events)|*.Events"
-            .InitialDirectory = ""
-            If .ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                Try
-                    Dim myFileInfo As New System.IO.FileInfo(.FileName)
-                    ' The imported file keeps its name. Its name without the extension must match
-                    ' the table's Name column for it to be selected.
-                    FileCopy(.FileName, MainPath & "EventsTables\" & myFileInfo.Name)
-                    RefreshDtEventsTables(Hyear)
-                    RefreshBinding()
-                    conSelRowIndex = FindRowIndex(myFileInfo.Name.Replace(myFileInfo.Extension, ""))
-                    ' The events panel is pointed at the copied file, not at the source.
-                    frmMain.ucMain1.ucEvents1.prFileName = MainPath & "EventsTables\" & myFileInfo.Name
-                Catch ex As Exception
-                    MsgBox(ex.Message)
-                End Try
-            Else
-                Exit Sub
-            End If
-        End With
+        Using myOpenFileDialog As New System.Windows.Forms.OpenFileDialog()
+            With myOpenFileDialog
+                .FileName = ""
+                .Filter = "Events Files (*.Events)|*.Events"
+                .InitialDirectory = ""
+                If .ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+                    Try
+                        Dim myFileInfo As New System.IO.FileInfo(.FileName)
+                        ' The imported file keeps its name. Its name without the extension must match
+                        ' the table's Name column for it to be selected.
+                        FileCopy(.FileName, MainPath & "EventsTables\" & myFileInfo.Name)
+                        RefreshDtEventsTables(Hyear)
+                        RefreshBinding()
+                        conSelRowIndex = FindRowIndex(myFileInfo.Name.Replace(myFileInfo.Extension, ""))
+                        ' The events panel is pointed at the copied file, not at the source.
+                        frmMain.ucMain1.ucEvents1.prFileName = MainPath & "EventsTables\" & myFileInfo.Name
+                    Catch ex As Exception
+                        MsgBox(ex.Message)
+                    End Try
+                Else
+                    Exit Sub
+                End If
+            End With
+        End Using
     End Sub
     Private Sub tsbRefresh_Click(sender As System.Object, e As System.EventArgs) Handles tsbRefresh.Click
         RefreshDtEventsTables(Hyear)

@@ -305,8 +305,13 @@ Public Class EventsTests
         Dim ev = f.ucMain1.ucEvents1
         Dim before = Path.GetFileNameWithoutExtension(ev.prFileName)
         Dim outside = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ev_j6imp.Events")
+        Dim jewish = f.conIsJewish
         Click(f.tsbEditState)
         Try
+            ' The Jewish calendar mode shows each table's calendar type, also after a refresh.
+            f.conIsJewish = True
+            Click(Tables.tsbRefresh)
+            Assert.True(Tables.dgTables.Columns("CalendarType").Visible)
             ' Add, then Cancel on "copy an existing table?": no table is made.
             Using a As New Answerer(TableProps("ev_j6c", 0), Reply(DialogResult.Cancel))
                 Click(Tables.tsbAddTable)
@@ -354,6 +359,7 @@ Public Class EventsTests
             Assert.False(File.Exists(TableFile("ev_j6b")))
             Assert.DoesNotContain("ev_j6b", Col(DvEventsTables, "Name"))
         Finally
+            f.conIsJewish = jewish
             If File.Exists(outside) Then File.Delete(outside)
             Restore(before, "ev_j6", "ev_j6b", "ev_j6imp", "ev_j6c")
         End Try
@@ -380,21 +386,24 @@ Public Class EventsTests
         End Try
     End Sub
 
-    ' The open table deleted from the first row, with one table left: Real time opens the day's
-    ' table instead of ringing on with the deleted one. (Starting at day 0, it sorts first.)
+    ' The open table deleted from the first row: adding a table doesn't save it back, and Real
+    ' time opens the day's table instead of ringing on with the deleted one. (Starting at day 0,
+    ' it sorts first.)
     <Fact>
     Public Sub J6_DeletedOpenTableIsNotKeptForRealTime()
         Dim f = TestApp.Main()
         Dim before = EditNewTable("ev_j6d", "0")
         Try
             Assert.Equal(0, Tables.conSelRowIndex)
-            Using a As New Answerer(Reply(DialogResult.Yes))
+            Using a As New Answerer(Reply(DialogResult.Yes), TableProps("ev_j6e", 0), Reply(DialogResult.No))
                 Click(Tables.tsbDeleteTable)
+                Click(Tables.tsbAddTable)
             End Using
+            Assert.False(File.Exists(TableFile("ev_j6d")))
             Click(f.tsbRealTime)
             Assert.EndsWith(before & ".Events", f.ucMain1.ucEvents1.prFileName)
         Finally
-            Restore(before, "ev_j6d")
+            Restore(before, "ev_j6d", "ev_j6e")
         End Try
     End Sub
 

@@ -194,6 +194,35 @@ Public Class RelayAudioTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' An empty first file is passed over: the next one plays. The streams opened only to test
+    ''' the files are freed (at most the playing one is new).
+    ''' </summary>
+    <Fact>
+    Public Sub J12_AnEmptyFirstFileIsPassedOverAndTestStreamsAreFreed()
+        Dim f = TestApp.Main()
+        Dim Dir = TestApp.Folder & "TestMusic0"
+        Dim OldDir = pSettings.SelMusicDir
+        Dim Streams = CType(GetType(Un4seen.Bass.Bass).GetField("Streams", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Collections.IDictionary)
+        Try
+            Directory.CreateDirectory(Dir)
+            File.WriteAllBytes(Dir & "\a.wav", {})
+            WriteWav(Dir & "\b.wav", 0.5)
+            WriteWav(Dir & "\c.wav", 0.5)
+            pSettings.SelMusicDir = Dir
+            Dim Before = Streams.Count
+            f.tsbPlayDir.PerformClick()
+            Assert.InRange(Streams.Count - Before, 0, 1)
+            Assert.True(TestApp.Wait(Function() bsp(4).prBASS_ACTIVE = Un4seen.Bass.BASSActive.BASS_ACTIVE_PLAYING, 1500))
+            Assert.EndsWith("b.wav", bsp(4).prPlayListFiles(bsp(4).prAudioFilesIndex))
+        Finally
+            f.conAudioState = AudioStateEnum.StandBy
+            pSettings.SelMusicDir = OldDir
+            bsp(4).prPlayListFiles = New String() {}
+            Directory.Delete(Dir, True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub J13_MicButtonSwitchesInput_DialogSavesDeviceAndVolume()
         Dim f = TestApp.Main()
