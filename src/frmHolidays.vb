@@ -90,7 +90,8 @@ Public Class frmHolidays
 
         EditMode = True
 
-        If chkAdvance.Checked Then
+        ' A header's double click (row -1) edits nothing.
+        If chkAdvance.Checked And conIndex >= 0 Then
             Dim theDataRowView As DataRowView = dvHolidaysNew.Item(HolidaysIndex)
             EditHoliday_Sub(theDataRowView, EditMode)
         End If
@@ -269,8 +270,9 @@ Public Class frmHolidays
 
         EditMode = True
 
-        ' Beeps when the stored index is past the last row, e.g. after rows were deleted.
-        If conIndex <= dvHolidaysNew.Count - 1 Then
+        ' Beeps when the stored index is -1 (a header click) or past the last row, e.g. after
+        ' rows were deleted.
+        If conIndex >= 0 And conIndex <= dvHolidaysNew.Count - 1 Then
             Dim theDataRowView As DataRowView = dvHolidaysNew.Item(HolidaysIndex)
             EditHoliday_Sub(theDataRowView, EditMode)
         Else
@@ -433,11 +435,11 @@ Public Class frmHolidays
             Save_Holidays_File()
             RefreshBinding()
 
-            ' Selects the row above the deleted one.
+            ' Selects the row above the deleted one, or the first row.
             If LastIndex > 0 Then
                 conIndex = LastIndex - 1
             Else
-                conIndex = 1
+                conIndex = 0
             End If
 
         End If

@@ -92,9 +92,9 @@ Public Class ucEmergency
 #Region " ToolStrip Events "
     Private Sub tsbAddEvent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbAddEvent.Click
         Dim nR As DataRow
-        ' The new ID is the current row count, so with 4 rows the new row gets ID 4 and the name
-        ' New_4.
-        Dim NewID As Short = CShort(dtEmergencySounds.Rows.Count)
+        ' The new ID is one above the highest, so after a delete it still names no other row:
+        ' with IDs 0, 2 and 3 the new row gets ID 4 and the name New_4. The first gets 0.
+        Dim NewID As Short = CShort(If(dtEmergencySounds.Rows.Count = 0, 0, dtEmergencySounds.Compute("Max(ID)", "") + 1))
         nR = ModEmergencySounds.NewDataRowEvent(dtEmergencySounds, NewID)
         nR.Item("AlarmName") = "New_" & NewID.ToString
         dtEmergencySounds.Rows.Add(nR)
@@ -235,6 +235,8 @@ Public Class ucEmergency
         frmMain.LastFrmMainState = frmMain.conState
         PlayPause = True
         LoopCounter = 0
+        ' The row asked for is the one played, shown and repeated.
+        SelRowIndex = Index
         Play_Emergency_Sound(SelRowIndex)
         tmrEmergency.Enabled = True
     End Sub
@@ -292,6 +294,8 @@ Public Class ucEmergency
     Private Sub StopPlay()
         bsp(2).CloseClip()
         tsbPlay.Image = My.Resources.Z_Play
+        tsbPlay.Enabled = True
+        tsbStop.Enabled = False
         PlayPause = True
         tmrEmergency.Enabled = False
     End Sub
@@ -369,6 +373,8 @@ Public Class ucEmergency
     End Sub
     Private Sub tsbStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbStop.Click
         tsbStop_Click_Sub()
+        ' Back to the state saved when the playback began, as after its last play.
+        frmMain.conState = frmMain.LastFrmMainState
     End Sub
     Friend Sub tsbStop_Click_Sub()
         bsp(2).CloseClip()

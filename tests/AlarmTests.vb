@@ -59,6 +59,7 @@ Public Class AlarmTests
             uc.tsbPlay.PerformClick()
             Assert.True(Wait(Function() Not uc.tmrEmergency.Enabled, 5000))
             Assert.Equal(3, Plays)
+            Assert.True(uc.tsbPlay.Enabled AndAlso Not uc.tsbStop.Enabled)
             Assert.EndsWith("Emergency Sounds\drill_t.wav", bsp(2).prPlayListFiles(0))
             ' Back to the state Play was pressed in.
             Assert.Equal(AudioForm_StateEnum.Emergency, CType(f.conState, AudioForm_StateEnum))
@@ -111,11 +112,60 @@ Public Class AlarmTests
             Assert.Equal(2, Plays)
             Assert.EndsWith("Emergency Sounds\contact_t.wav", bsp(2).prPlayListFiles(0))
             Assert.Equal(AudioForm_StateEnum.Alarms, CType(f.conState, AudioForm_StateEnum))
+
+            ' Again, and Stop pressed while it plays: Real time resumes as well.
+            File.WriteAllText(Inputs, "1")
+            Assert.True(Wait(Function() Plays > 2, 3000))
+            File.Delete(Inputs)
+            uc.tsbStop.PerformClick()
+            Assert.False(uc.tmrEmergency.Enabled)
+            Assert.Equal(AudioForm_StateEnum.Alarms, CType(f.conState, AudioForm_StateEnum))
         Finally
             File.Delete(Inputs)
             f.conDryContact = False
             f.ucMain1.prControlKind = Kind
             RemoveHandler bsp(2).NormalMessage, Count
+            ReloadEmergencyList()
+            f.tsbRealTime.PerformClick()
+            File.Delete(Wav)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J10_PlayTakesTheRowAskedAndANewMessageAfterADeleteEditsItsOwnRow()
+        Dim f = TestApp.Main()
+        Dim uc = f.ucMain1.ucEmergency1
+        Dim ListFile = TestApp.Folder & "Emergency Sounds/EmergencySounds.txt"
+        Dim Kept = File.ReadAllBytes(ListFile)
+        Dim Wav = TestApp.Folder & "Emergency Sounds/second_t.wav"
+        WriteWav(Wav, 0.3)
+        Try
+            ' The rows left when the first of three (ID 0) was deleted; only the second has a file.
+            dtEmergencySounds = ModEmergencySounds.CreateNewTable("Null")
+            For i = 1 To 2
+                Dim r = ModEmergencySounds.NewDataRowEvent(dtEmergencySounds, i)
+                r("AlarmName") = "New_" & i : r("FileName") = If(i = 2, "second_t.wav", "none_t.wav")
+                dtEmergencySounds.Rows.Add(r)
+            Next
+            dvEmergencySounds = dtEmergencySounds.DefaultView
+            uc.RefreshBinding()
+            uc.SelRowIndex = 0
+            uc.Emergency_Sound_Sub(1)
+            Assert.EndsWith("second_t.wav", bsp(2).prPlayListFiles(0))
+            uc.tsbStop.PerformClick()
+
+            f.tsbEditState.PerformClick()
+            Dim Opened = ""
+            Using a As New Answerer(Sub(d)
+                                        Opened = DirectCast(d, frmEditEmergencySoundEvent).txtEventText.Text
+                                        d.DialogResult = DialogResult.Cancel
+                                    End Sub)
+                uc.tsbAddEvent.PerformClick()
+            End Using
+            Assert.Equal("New_3", Opened)
+            Assert.Equal(3, dtEmergencySounds.Rows.Cast(Of DataRow).Select(Function(r) r("ID")).Distinct.Count)
+        Finally
+            File.WriteAllBytes(ListFile, Kept)
             ReloadEmergencyList()
             f.tsbRealTime.PerformClick()
             File.Delete(Wav)
@@ -210,6 +260,40 @@ Public Class AlarmTests
                 End Using
                 Assert.Equal({"New_1"}, Opened)
                 Assert.Equal({"First", "Second"}, dtHolidaysNew.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Name"))).OrderBy(Function(x) x))
+            End Sub)
+    End Sub
+
+    ''' <summary>The holidays grid's click or double click handler, as the grid calls it (row -1: a header).</summary>
+    Private Shared Sub CellEvent(h As frmHolidays, Name As String, Row As Integer)
+        GetType(frmHolidays).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(h, {h.dg1, New DataGridViewCellEventArgs(0, Row)})
+    End Sub
+
+    <Fact>
+    Public Sub J15_DeletingTheFirstRangeSelectsTheNext_HeaderClicksEditNothing()
+        WithHolidays(
+            Sub(h)
+                Using a As New Answerer(Typed("t_hol_e"), Range(#3/4/2030#, #3/4/2030#, "First"), Range(#4/4/2030#, #4/4/2030#, "Second"))
+                    h.tsbNew.PerformClick()
+                    h.tsbAdd.PerformClick()
+                    h.tsbAdd.PerformClick()
+                End Using
+                CellEvent(h, "DG1_CellClick", 0)
+                Dim Opened As New List(Of String)
+                Using a As New Answerer(Yes, Sub(d)
+                                                 Opened.Add(DirectCast(d, frmEditHolidayRecord).txtName.Text)
+                                                 d.DialogResult = DialogResult.Cancel
+                                             End Sub)
+                    h.tsbDelete.PerformClick()
+                    h.tsbEdit.PerformClick()
+                End Using
+                Assert.Equal({"Second"}, Opened)
+
+                ' A column header's click, then Edit, or its double click (row -1) edits nothing.
+                Dim n = Dialogs.Count
+                CellEvent(h, "DG1_CellClick", -1)
+                h.tsbEdit.PerformClick()
+                CellEvent(h, "DG1_CellDoubleClick", -1)
+                Assert.Equal(n, Dialogs.Count)
             End Sub)
     End Sub
 
