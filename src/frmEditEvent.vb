@@ -245,10 +245,12 @@ Public Class frmEditEvent
         txtAllFileNames_Real.Text = filename
     End Sub
     ''' <summary>
-    ''' Both play buttons are reset because either one may have started playback.
+    ''' Both play buttons are reset because either one may have started playback. A preview that
+    ''' ran gives the zones back to the main window's outputs.
     ''' </summary>
     Private Sub StopPlay()
         bsp(0).CloseClip()
+        If Not PlayPause Then frmMain.conAudioState = frmMain.conAudioState
         btnPlay.BackgroundImage = My.Resources.נגן
         btnPlayDir.BackgroundImage = My.Resources.נגן
         PlayPause = True

@@ -636,8 +636,8 @@ StatusFound:
         End Get
         Set(ByVal value As Boolean)
             If pSettings.Is_Hide <> value Then
-                pSettings.SaveSettings()
                 pSettings.Is_Hide = value
+                pSettings.SaveSettings()
             End If
             Select Case value
                 Case False
@@ -1377,7 +1377,7 @@ StatusFound:
                 If Not IF_Music.Exists Then
                     showMsg((NotExist(ConInterfaceLanguage) & vbNewLine & IF_Music.Name), , "Play_Or_Stop_Siren_Sub")
                 Else
-                    If bsp(AudioStateEnum.User_Alarm)(False) Then
+                    If bsp(AudioStateEnum.Siren)(False) Then
                         Dim Volume As Byte = dvAudioSources(AudioStateEnum.Siren)("Volume")
                         bsp(AudioStateEnum.Siren).Play_Playlist(New String() {IF_Music.FullName}, Volume, ToMic)
                         Dim ms As Integer = bsp(AudioStateEnum.Siren).getDuration * 1000
@@ -1485,7 +1485,7 @@ StatusFound:
         Try
             Process.Start(MainPath & "choveret.pdf")
         Catch ex As Exception
-
+            MsgBox(MainPath & "choveret.pdf" & vbNewLine & ex.Message)
         End Try
     End Sub
 
@@ -1684,7 +1684,8 @@ StatusFound:
             p.StartInfo.FileName = MainPath & "UpdateProgram.exe"
             p.Start()
         Catch ex As Exception
-            p.Kill()
+            ' Nothing started, so nothing to kill: the file's name and the reason are shown.
+            MsgBox(p.StartInfo.FileName & vbNewLine & ex.Message)
         End Try
     End Sub
 

@@ -323,7 +323,7 @@ Partial Public Class frmOptions
         ' The audio source grid edits live in dtAudioSources and are written to disk only here,
         ' when the form closes.
         Call SaveAudioSourcesFile(MainPath & "GeneralData\AudioSources.dat", dtAudioSources)
-        Play_Or_Stop_Sub(False, btnAlarmSound.Name)
+        Play_Or_Stop_Sub(False, btnPlaySiren.Name)
 
         ' Cleared last, after all saving is done, mirroring the flag set at the start of Load.
         frm_Options_Visible = False

@@ -233,6 +233,9 @@ Partial Public Class frmOptions
                 tSendMailOk = x.SendContactUsMail(txtMailAddress.Text, "support@vendor.example", "Feedback", txtFeedback.Text)
                 If tSendMailOk Then
                     MsgBox(stMsg3(InterfaceLanguage))
+                    ' Only a letter that was sent is recorded, so a failed one can be sent again.
+                    gl = txtFeedback.Text
+                    gm = txtMailAddress.Text
                 Else
                     ' This message is not localised, unlike the other replies.
                     MsgBox("Feedback Failed")
@@ -240,11 +243,6 @@ Partial Public Class frmOptions
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
-
-            ' These are recorded even when sending returned False or threw. The same letter
-            ' therefore cannot be retried unchanged.
-            gl = txtFeedback.Text
-            gm = txtMailAddress.Text
         End If
 
     End Sub

@@ -79,8 +79,9 @@ Module modEventsTables
                         NewRow(CInt(i / 2)) = Val(a(i + 1))
                     Catch e As Exception
                         ' If a value fits neither as text nor as a number, the row is replaced by
-                        ' the default Civil row.
+                        ' the default Civil row, and no later pair is read into it.
                         NewRow = NewDataRowEvent(TableName, "Civil")
+                        Exit For
                     End Try
                 End Try
 

@@ -12,8 +12,9 @@ Module modNewVersion
             Dim httpReq As HttpWebRequest = WebRequest.Create(FileName)
             httpReq.Credentials = New System.Net.NetworkCredential()
             httpReq.Method = "GET"
-            Dim httpRes As HttpWebResponse = httpReq.GetResponse
-            Return httpRes.LastModified
+            Using httpRes As HttpWebResponse = httpReq.GetResponse
+                Return httpRes.LastModified
+            End Using
         Catch ex As Exception
             Return New Date(2000, 1, 1)
         End Try

@@ -281,12 +281,12 @@ Public Class ucEvents
                 .Columns.Item("2").DisplayIndex = FirstDayIndex + 1
                 .Columns.Item("3").DisplayIndex = FirstDayIndex + 2
                 .Columns.Item("4").DisplayIndex = FirstDayIndex + 3
-                .Columns.Item("5").DisplayIndex = FirstDayIndex + 5
-                .Columns.Item("6").DisplayIndex = FirstDayIndex + 6
-                .Columns.Item("7").DisplayIndex = FirstDayIndex + 7
-                .Columns.Item("Alarm_Volume").DisplayIndex = FirstDayIndex + 8
-                .Columns.Item("AudioInfo").DisplayIndex = FirstDayIndex + 9
-                .Columns.Item("Pa_Areas").DisplayIndex = FirstDayIndex + 10
+                .Columns.Item("5").DisplayIndex = FirstDayIndex + 4
+                .Columns.Item("6").DisplayIndex = FirstDayIndex + 5
+                .Columns.Item("7").DisplayIndex = FirstDayIndex + 6
+                .Columns.Item("Alarm_Volume").DisplayIndex = FirstDayIndex + 7
+                .Columns.Item("AudioInfo").DisplayIndex = FirstDayIndex + 8
+                .Columns.Item("Pa_Areas").DisplayIndex = FirstDayIndex + 9
 
 
                 .RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.EnableResizing

@@ -399,7 +399,7 @@ Public Class ucMain
             If Apply Then
                 Dim Outputs(prRelaysCount - 1) As Boolean
                 For i = 0 To 0
-                    Outputs = GetOutputs(myAudioState, prRelaysCount, i, "Package", prPackageIndex)
+                    Outputs = GetOutputs(myAudioState, prRelaysCount, i, "Package", Val(Tag))
                     SetPowerAreas(Outputs, conFreeLicence, i)
                 Next
 
@@ -794,9 +794,9 @@ Public Class ucMain
                 bsp(0).CloseClip()
                 msg = ex.Message
                 ' Static and measured in seconds of the day, so at most one protocol row is
-                ' written per 60 seconds.
+                ' written per 60 seconds; a time below the stored one is a new day.
                 Static ShowClient_Status_MSG_Counter As Int32 = 0
-                If Now.TimeOfDay.TotalSeconds > ShowClient_Status_MSG_Counter + 60 Then
+                If Now.TimeOfDay.TotalSeconds > ShowClient_Status_MSG_Counter + 60 Or Now.TimeOfDay.TotalSeconds < ShowClient_Status_MSG_Counter Then
                     ShowClient_Status_MSG_Counter = Now.TimeOfDay.TotalSeconds
                     If frmMain.conState = AlarmsState.Real_Time Then
                         WriteProtocolRow(conCivilDate, FileName_Or_DirName, msg, ucEvents1.dgEvents("EventText", FirstEnableEvent).Value)

@@ -301,8 +301,8 @@ Public Class OptionsTests
     End Sub
 
     ''' <summary>
-    ''' Help stays silent and record gives its message (neither ships here); cut music and remote
-    ''' support start their stand-in, with no message.
+    ''' Help and record give their messages (neither ships here); cut music and remote support
+    ''' start their stand-in, with no message.
     ''' </summary>
     <Fact>
     Public Sub OutsideProgramsStartOrGiveTheCodesOwnAnswer()
@@ -312,13 +312,13 @@ Public Class OptionsTests
             Dim n = TestApp.Dialogs.Count
             f.tsbHelp.PerformClick()
             TestApp.Pump(200)
-            Assert.Equal(n, TestApp.Dialogs.Count)
-            f.tsbRecord.PerformClick()
             Assert.Equal(n + 1, TestApp.Dialogs.Count)
+            f.tsbRecord.PerformClick()
+            Assert.Equal(n + 2, TestApp.Dialogs.Count)
             f.tsbCutMusic.PerformClick()
             TestApp.Pump(500)
             o.btnTeamViewer.PerformClick()
-            Assert.Equal(n + 1, TestApp.Dialogs.Count)
+            Assert.Equal(n + 2, TestApp.Dialogs.Count)
         Finally
             CloseForm(o)
         End Try
