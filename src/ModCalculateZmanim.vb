@@ -68,8 +68,8 @@ Module ModCalculateZmanim
         ' position is taken at the rising time.
         Dim JD2a As Double = JD_startPoint + DeltaT(JD_startPoint) / 86400
 
-        ' In both modes, the azimuth used for the correction lookup comes from this rising-time
-        ' position.
+        ' The azimuth used for the sunrise correction lookup comes from this rising-time
+        ' position; sunset's comes from the position at the setting time.
         SunData(JD2a, TP, StarDt)
 
         Dim Diff_toSet As Double
@@ -78,6 +78,7 @@ Module ModCalculateZmanim
             Case Av_Sunrise
                 Diff_toSet = Real_Sunrise_Diff(TP.Seconds_addition_to_Sunrise, StarDt.Azimuth)
             Case Av_Sunset
+                SunData(JD2 + DeltaT(JD2) / 86400, TP, StarDt)
                 Diff_toSet = Real_sunset_Diff(TP.Seconds_addition_to_Sunset, StarDt.Azimuth)
         End Select
 
@@ -805,8 +806,7 @@ Module ModCalculateZmanim
         AddColumnToTable(dtZmanim, "PlaceHeightCal", GetType(Boolean), False)
     End Sub
     ''' <summary>
-    ''' Input mode never sets a return value, so it returns False even on success. Only Output mode
-    ''' returns True.
+    ''' True when the table was opened or saved; False when that failed.
     ''' </summary>
     Public Function ZmanimTable_Save_Or_Open(ByVal Filename As String, ByVal OpenMode As OpenMode, ByRef dtZmanim As DataTable, Optional ByVal Check_Preserved_Name As Boolean = True) As Boolean
         Select Case OpenMode
@@ -836,6 +836,7 @@ Module ModCalculateZmanim
                     Remove_Column_From_Table(dtZmanim, "UTtime")
 
                     ZmanimTableChangedDll = False
+                    Return True
                 Catch ex As Exception
                     If ShowMsgBox Then MsgBox("ZmanimTable_Save_Or_Open" & vbCrLf & ex.Message)
                 End Try

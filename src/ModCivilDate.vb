@@ -531,12 +531,13 @@ L0:
             ' Example: 1 January on a Tuesday (WkDay 3) gives 0 + 9 → week 1. Saturday 5 January
             ' (index 4) gives 13 → week 1. Sunday 6 January (index 5) gives 14 → week 2.
             Case Globalization.CalendarWeekRule.FirstDay : DayOfTheYear += WkDay + 7 - 1
-            Case Globalization.CalendarWeekRule.FirstFullWeek : If WkDay = 1 Then DayOfTheYear += 7 Else DayOfTheYear += -7
+            ' The other rules count from the first Sunday of week 1; days before it give week 0.
+            Case Globalization.CalendarWeekRule.FirstFullWeek : If WkDay = 1 Then DayOfTheYear += 7 Else DayOfTheYear += WkDay - 1
             Case Globalization.CalendarWeekRule.FirstFourDayWeek
                 If WkDay <= 4 Then
-                    DayOfTheYear += WkDay
+                    DayOfTheYear += WkDay + 7 - 1
                 Else
-                    DayOfTheYear += WkDay - 7
+                    DayOfTheYear += WkDay - 1
                 End If
         End Select
 
@@ -998,8 +999,8 @@ L0:
                 s1 = Parasha(thd, IsChool(TP))
                 HebMonthDateStr = HaftaraString(thd, "ספרדים", IsChool(TP), TextLanguage)
 
-            Case 21 : HebMonthDateStr = "   "
-            Case 22 : HebMonthDateStr = " --- "
+            Case "21" : HebMonthDateStr = "   "
+            Case "22" : HebMonthDateStr = " --- "
             Case "Mashiv Haruach"
                 NJDTHD(JD, TimeZone, Summer, Lhy, Lhm, Lhd, H)
                 If IsLeap(Lhy) And Lhm > 6 Then Lhm = Lhm - 1
@@ -1145,12 +1146,12 @@ L0:
             Case CShort(2001).ToString : NJDTLD(JD, TP.nTimeZone, TP.nSummer, Ly, Lm, Ld, H) : NewLdate(Ly, Lm, Ld, NewLm, NewLd, True)
                 Return CStr(NewLd)
 
-            Case (31) : NJDTLD(JD, TP.nTimeZone, TP.nSummer, Ly, Lm, Ld, H)
+            Case "31" : NJDTLD(JD, TP.nTimeZone, TP.nSummer, Ly, Lm, Ld, H)
                 Dim SelectedDate As New Date(Ly, Lm, Ld)
                 Return Format(SelectedDate, "Short Date")
             Case CShort(2000).ToString : NJDTLD(JD, TP.nTimeZone, TP.nSummer, Ly, Lm, Ld, H) : NewLdate(Ly, Lm, Ld, NewLm, NewLd, True) : Return LangLoaziMonthName(NewLm, TextLanguage)
-            Case (26) : NJDTLD(JD, TP.nTimeZone, TP.nSummer, Ly, Lm, Ld, H) : Return WeeklyDafYomi(JD, TP)
-            Case (27) : Return LdateWeekly(JD, TP)
+            Case "26" : NJDTLD(JD, TP.nTimeZone, TP.nSummer, Ly, Lm, Ld, H) : Return WeeklyDafYomi(JD, TP)
+            Case "27" : Return LdateWeekly(JD, TP)
             Case "Julian Day" : Return (Format(JD, "##########.####"))
             Case Else : Return ("***")
 
@@ -1373,7 +1374,7 @@ L0:
         ' In the same month the result is "1 - 7 month"; otherwise both months are named, as in
         ' "29 January - 4 February" with Hebrew names. The names are single words, so Split yields
         ' name and day.
-        If Lmh1(0) = Lmh2(0) Then D = UBound(Lmh1) : Return Lmh2(1) & " - " & Lmh1(1) & " " & Lmh1(0) Else Return Lmh1(1) & " " & Lmh1(0) & " - " & Lmh2(1) & " " & Lmh2(0)
+        If Lmh1(0) = Lmh2(0) Then D = UBound(Lmh1) : Return Lmh1(1) & " - " & Lmh2(1) & " " & Lmh1(0) Else Return Lmh1(1) & " " & Lmh1(0) & " - " & Lmh2(1) & " " & Lmh2(0)
     End Function
     Public Function GG(ByVal Str As String) As String
         Return Str

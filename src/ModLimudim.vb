@@ -391,7 +391,7 @@ Module ModLimudim
         Dim DayID As Short = JdToDay(JD, TP.nSummer + TP.nTimeZone)
         Dim hdd As Single, hhd, hhr, hhy As Short
         NJDTHD(JD + 7 - DayID, TP.nTimeZone, TP.nSummer, hhy, hhr, hhd, hdd)
-        If Hag(hhy, hhr, hhr, IsChool(TP)) = "Hag" Then JD += 7
+        If Hag(hhy, hhr, hhd, IsChool(TP)) = "Hag" Then JD += 7
         ' DayID runs 1 to 7. Days 1 and 7 get fixed labels, and the rest get their weekday name.
         Select Case DayID - 1
             Case 1, 2, 3, 4, 5 : Chumash = WeekDayNameLang(DayID, 1)
@@ -403,7 +403,7 @@ Module ModLimudim
         Dim str_sahbat As String = ModHebDate.Parasha(HD, IsChool(TP))
         Dim CPos As Short = InStr(str_sahbat, "שבת")
         If CPos > 0 And CPos > 2 Then str_sahbat = Left(str_sahbat, CPos - 2)
-        Return "חומש, " & Chumash & "עם פרש^י"
+        Return "חומש, " & str_sahbat & " " & Chumash & " עם פרש^י"
     End Function
     ''' <summary>
     ''' Covers day 1 to day 7 of JD's week. Both tractate names are shown only when the week crosses
@@ -746,7 +746,7 @@ Module ModLimudim
         Static bRambam613 As Boolean, Rambam613Mitzvot() As String
         Dim jd As Double = DateToJD(MyDate, TP.nTimeZone + TP.nSummer)
         Dim JD0 As Double = HebDateToJd(HebrewDate(5766, 11, 13, MyDate.TimeOfDay.TotalHours), TP.nSummer + TP.nTimeZone)
-        Dim DayNum As Short
+        Dim DayNum As Short = CInt(jd - JD0 - 1) Mod 339
         If DayNum < 0 Then DayNum += 339
         If bRambam613 = False Then bRambam613 = True : Rambam613Mitzvot = Split(My.Resources.res_Fixed_Texts.Rambam_613, vbCrLf)
         ' The resource stores ^ where a double quote belongs.

@@ -20,14 +20,14 @@ Class cContent
     ''' </summary>
     Private Sub SetColumnsTable(ByRef DT As DataTable, ByVal dtZmanim As DataTable, ByVal Column_0_Name As String)
         With DT
-            ' With no zman rows the table gets no columns at all, not even the label column.
+            ' With no zman rows the table gets only the label column, which callers fill.
+            .Columns.Add(Column_0_Name)
             If dtZmanim.Rows.Count = 0 Then Exit Sub
             Dim MS As Integer = 0
             Dim sAddCaption As String
             Dim sCol As String
             Dim DS As String
             Dim tS As String
-            .Columns.Add(Column_0_Name)
             ' The counter is a Byte, so more than 256 rows in dtZmanim overflows it.
             For ZM As Byte = 0 To dtZmanim.Rows.Count - 1
                 If dtZmanim.Rows(ZM)("ZmanDisplay") Then
@@ -59,8 +59,8 @@ AddColumn:
     End Sub
 
     ''' <summary>
-    ''' One row per displayed zman for the day NJD, with name and formatted time. Every time is
-    ''' formatted with TP's offsets.
+    ''' One row per displayed zman for the day NJD, with name and formatted time. Each time is
+    ''' formatted with its row's place (TP or its special location) and that day's offset.
     ''' </summary>
     Public Function Content_DailyTimes_For_Website(NJD As Double, TP As PlaceProperties, dtZmanim As DataTable, ByVal TextLanguage As Byte, ByVal dtLocations As DataTable, ByVal Password As Long) As DataTable
         Dim DT As New DataTable
@@ -108,7 +108,7 @@ AddColumn:
                     .Rows.Add()
                     .Rows(Zm)(0) = dtZmanim.Rows(ZR)("ZmanName").Replace("'", "׳"c)
                     Dim sDetails As String = dtZmanim.Rows(ZR)("Details").ToString
-                    .Rows(Zm)(1) = JdToZman(UTtimeArr(ZR), TP, dtZmanim.Rows(ZR)("ViewOption"), TextLanguage, "אשכנז", sDetails)
+                    .Rows(Zm)(1) = JdToZman(UTtimeArr(ZR), TX, dtZmanim.Rows(ZR)("ViewOption"), TextLanguage, "אשכנז", sDetails)
                 End If
             Next
         End With
@@ -117,8 +117,8 @@ AddColumn:
 
 
     ''' <summary>
-    ''' Like the website table, but keeps only rows that pass CheckTodayTomorrow, and formats
-    ''' each time with its own place and offset.
+    ''' Like the website table, but keeps only rows that pass CheckTodayTomorrow, and takes each
+    ''' row's offset at the zman's own instant.
     ''' </summary>
     Public Function Content_DailyTimes(NJD As Double, TP As PlaceProperties, dtZmanim As DataTable, ByVal TextLanguage As Byte, ByVal dtLocations As DataTable, ByVal Password As Long) As DataTable
         Dim DT As New DataTable
@@ -1548,8 +1548,10 @@ AddColumn:
         Dim X As String = ""
         Dim HD As Hebrew_Date
         MsgBox("מחייב הפעלת ZALVIRIO.UniZman")
-        ' Non-numeric input or Cancel makes CShort throw.
-        Hyear = CShort(InputBox("Input Hyear!", , 5771))
+        ' Cancel or non-numeric input ends the build.
+        Dim sHyear As String = InputBox("Input Hyear!", , 5771)
+        If Not IsNumeric(sHyear) Then Exit Sub
+        Hyear = CShort(sHyear)
         Dim HB As Integer = 12
         If SignYear(Hyear) = "מעוברת" Then HB = 13
 

@@ -101,6 +101,37 @@ Public Class CalendarTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub RealSunsetTakesItsCorrectionAtTheSunsetAzimuth()
+        Dim Jer = PlaceDataByNumber(0)
+        Dim JD = CivilDateToJD(CivilDate(2024, 6, 21, 12), Jer.nTimeZone)
+        Dim Plain = Real_Sunrise_or_sunset(Jer, JD, Av_Sunset)
+        ' 60 s for each azimuth of the western half of the sky, none in the eastern half.
+        Jer.Seconds_addition_to_Sunset = String.Join(" ", Enumerable.Range(0, 720).Select(Function(i) (i / 2).ToString & "=" & If(i > 360, 60, 0)))
+        Assert.InRange((Real_Sunrise_or_sunset(Jer, JD, Av_Sunset) - Plain) * 86400, 59.5, 60.5)
+    End Sub
+
+    ''' <summary>Weeks from Sunday as the framework's calendar counts them; days before week 1 are week 0.</summary>
+    <Theory>
+    <InlineData(Globalization.CalendarWeekRule.FirstDay)>
+    <InlineData(Globalization.CalendarWeekRule.FirstFullWeek)>
+    <InlineData(Globalization.CalendarWeekRule.FirstFourDayWeek)>
+    Public Sub WeekNumbersFollowTheWeekRule(Rule As Globalization.CalendarWeekRule)
+        Dim Cal = Globalization.CultureInfo.InvariantCulture.Calendar
+        For n = 0 To 7 * 366
+            Dim d = #1/1/2024#.AddDays(n)
+            Dim W = Cal.GetWeekOfYear(d, Rule, DayOfWeek.Sunday)
+            If d.Month = 1 AndAlso W > 50 Then W = 0
+            Assert.Equal(W, CInt(GetWeekNumber(CivilDate(d.Year, d.Month, d.Day, 12), Rule)))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ChumashNamesTheWeeksPortionAndItsDay()
+        ' Monday 25 May 2026, in Israel: the portion of Shabbat 30 May, its second day.
+        Assert.Equal("חומש, בהעלתך שני עם פרש^י", Chumash(New Date(2026, 5, 25, 12, 0, 0), PlaceDataByNumber(0), 1))
+    End Sub
+
     <Theory>
     <InlineData(2026, 3, 14, 0, "ויקהל-פקודי")>
     <InlineData(2026, 5, 23, 0, "נשא")>
