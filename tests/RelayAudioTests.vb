@@ -165,27 +165,23 @@ Public Class RelayAudioTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub J12_MusicFolderLoopsItsFiles_SecondClickStops()
+    ''' <summary>
+    ''' A music folder of WAV files a, b, ... of these lengths (0: an empty file) and a text file, chosen
+    ''' in the settings for the steps; then stand-by, the folder chosen before, and the folder gone.
+    ''' </summary>
+    Private Shared Sub WithMusicFolder(Lengths As Double(), Steps As Action(Of frmMain))
         Dim f = TestApp.Main()
         Dim Dir = TestApp.Folder & "TestMusic"
         Dim OldDir = pSettings.SelMusicDir
         Try
             Directory.CreateDirectory(Dir)
-            WriteWav(Dir & "\a.wav", 0.5)
-            WriteWav(Dir & "\b.wav", 0.5)
+            For i = 0 To Lengths.Length - 1
+                Dim Name = Dir & "\" & ChrW(97 + i) & ".wav"
+                If Lengths(i) = 0 Then File.WriteAllBytes(Name, {}) Else WriteWav(Name, Lengths(i))
+            Next
             File.WriteAllText(Dir & "\notes.txt", "x")
             pSettings.SelMusicDir = Dir
-            f.tsbPlayDir.PerformClick()
-            Assert.Equal(AudioStateEnum.Play_Dir, CType(f.conAudioState, AudioStateEnum))
-            Assert.Equal(2, bsp(4).prPlayListFiles.Length)
-            ' Past both files, a clip plays again (the player starts the next one on its 500 ms tick).
-            TestApp.Pump(2200)
-            Assert.True(TestApp.Wait(Function() bsp(4).prBASS_ACTIVE = Un4seen.Bass.BASSActive.BASS_ACTIVE_PLAYING, 700))
-            Assert.Equal(AudioStateEnum.Play_Dir, CType(f.conAudioState, AudioStateEnum))
-            f.tsbPlayDir.PerformClick()
-            Assert.Equal(Un4seen.Bass.BASSActive.BASS_ACTIVE_STOPPED, CType(bsp(4).prBASS_ACTIVE, Un4seen.Bass.BASSActive))
-            Assert.NotEqual(AudioStateEnum.Play_Dir, CType(f.conAudioState, AudioStateEnum))
+            Steps(f)
         Finally
             f.conAudioState = AudioStateEnum.StandBy
             pSettings.SelMusicDir = OldDir
@@ -194,33 +190,38 @@ Public Class RelayAudioTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub J12_MusicFolderLoopsItsFiles_SecondClickStops()
+        WithMusicFolder({0.5, 0.5},
+            Sub(f)
+                f.tsbPlayDir.PerformClick()
+                Assert.Equal(AudioStateEnum.Play_Dir, CType(f.conAudioState, AudioStateEnum))
+                Assert.Equal(2, bsp(4).prPlayListFiles.Length)
+                ' Past both files, a clip plays again (the player starts the next one on its 500 ms tick).
+                TestApp.Pump(2200)
+                Assert.True(TestApp.Wait(Function() bsp(4).prBASS_ACTIVE = Un4seen.Bass.BASSActive.BASS_ACTIVE_PLAYING, 700))
+                Assert.Equal(AudioStateEnum.Play_Dir, CType(f.conAudioState, AudioStateEnum))
+                f.tsbPlayDir.PerformClick()
+                Assert.Equal(Un4seen.Bass.BASSActive.BASS_ACTIVE_STOPPED, CType(bsp(4).prBASS_ACTIVE, Un4seen.Bass.BASSActive))
+                Assert.NotEqual(AudioStateEnum.Play_Dir, CType(f.conAudioState, AudioStateEnum))
+            End Sub)
+    End Sub
+
     ''' <summary>
     ''' An empty first file is passed over: the next one plays. The streams opened only to test
     ''' the files are freed (at most the playing one is new).
     ''' </summary>
     <Fact>
     Public Sub J12_AnEmptyFirstFileIsPassedOverAndTestStreamsAreFreed()
-        Dim f = TestApp.Main()
-        Dim Dir = TestApp.Folder & "TestMusic0"
-        Dim OldDir = pSettings.SelMusicDir
         Dim Streams = CType(GetType(Un4seen.Bass.Bass).GetField("Streams", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Collections.IDictionary)
-        Try
-            Directory.CreateDirectory(Dir)
-            File.WriteAllBytes(Dir & "\a.wav", {})
-            WriteWav(Dir & "\b.wav", 0.5)
-            WriteWav(Dir & "\c.wav", 0.5)
-            pSettings.SelMusicDir = Dir
-            Dim Before = Streams.Count
-            f.tsbPlayDir.PerformClick()
-            Assert.InRange(Streams.Count - Before, 0, 1)
-            Assert.True(TestApp.Wait(Function() bsp(4).prBASS_ACTIVE = Un4seen.Bass.BASSActive.BASS_ACTIVE_PLAYING, 1500))
-            Assert.EndsWith("b.wav", bsp(4).prPlayListFiles(bsp(4).prAudioFilesIndex))
-        Finally
-            f.conAudioState = AudioStateEnum.StandBy
-            pSettings.SelMusicDir = OldDir
-            bsp(4).prPlayListFiles = New String() {}
-            Directory.Delete(Dir, True)
-        End Try
+        WithMusicFolder({0, 0.5, 0.5},
+            Sub(f)
+                Dim Before = Streams.Count
+                f.tsbPlayDir.PerformClick()
+                Assert.InRange(Streams.Count - Before, 0, 1)
+                Assert.True(TestApp.Wait(Function() bsp(4).prBASS_ACTIVE = Un4seen.Bass.BASSActive.BASS_ACTIVE_PLAYING, 1500))
+                Assert.EndsWith("b.wav", bsp(4).prPlayListFiles(bsp(4).prAudioFilesIndex))
+            End Sub)
     End Sub
 
     <Fact>
