@@ -33,19 +33,19 @@ Public Module ModCivilDate
     Public Function AddDaysToCivilDate(ByVal MyDate As CSS.Civil_Date, ByVal AddDays As Single) As CSS.Civil_Date
 
         Dim JD As Double
-        Dim dtLanguageTypeBeforeMonth As Object = 0
+        Dim TimeZone As Object = 0
         ' The same zero offset is used both ways, so the time of day survives. AddDays may be
         ' fractional: 1.5 adds 36 hours.
-        LDTNJD(JD, dtLanguageTypeBeforeMonth, 0, MyDate.Year, MyDate.Month, MyDate.Day, MyDate.Hours)
+        LDTNJD(JD, TimeZone, 0, MyDate.Year, MyDate.Month, MyDate.Day, MyDate.Hours)
         JD = JD + AddDays
-        AddDaysToCivilDate = JdToCivilDate(JD, dtLanguageTypeBeforeMonth)
+        AddDaysToCivilDate = JdToCivilDate(JD, TimeZone)
 
 
     End Function
     Public Function AddMonthsToCivilDate(ByVal MyDate As CSS.Civil_Date, ByVal AddMonths As Single) As CSS.Civil_Date
 
 
-        Dim dtLanguageTypeBeforeMonth As Object = 0
+        Dim TimeZone As Object = 0
 
         ' CShort rounds AddMonths to whole months. Only one wrap is applied, so the month is valid
         ' only when Month + AddMonths is between -11 and 24. The day is kept, so 31 January plus
@@ -83,15 +83,15 @@ Public Module ModCivilDate
         ' If OldToNew = True the old date is known and the new date is calculated,
         ' else the new date is known and the old date is calculated.
         '==================================================================================================
-        Dim mn(12) As Int16, jj(12) As Int16, str3 As String
+        Dim mn(12) As Int16, jj(12) As Int16, MonthDaysStr As String
         Dim i As Int16, D As Int16, k1 As Int16, d4 As Boolean
         '====================================================================
         ' mn = number of days in each month of the old table
         ' jj = number of days in each month of the new table
         '====================================================================
-        str3 = "31 28 31 30 31 30 31 31 30 31 30 31 "
+        MonthDaysStr = "31 28 31 30 31 30 31 31 30 31 30 31 "
         For i = 1 To 12
-            k1 = Val(Mid(str3, i * 3 - 2, 2))
+            k1 = Val(Mid(MonthDaysStr, i * 3 - 2, 2))
             If i = 2 Then
                 d4 = (Lyear Mod 4 = 0) : If d4 Then k1 = 29
                 d4 = (Lyear Mod 100 = 0) : If d4 Then k1 = 28
@@ -155,8 +155,8 @@ Public Module ModCivilDate
         Dim y As Int16, m As Int16, d As Int16
         On Error GoTo L0
         NJDTLD(JD, TimeZone, 0, y, m, d, TimeHour)
-        Dim RangeStartDate As New Date(y, m, d)
-        With RangeStartDate
+        Dim LocalDate As New Date(y, m, d)
+        With LocalDate
             Return .AddHours(TimeHour)
         End With
 
@@ -246,46 +246,46 @@ L0:
         ' These are Static, so they keep their values between calls and are shared by every
         ' caller. Each region branch sets both SummerStart and SummerEnd before they are compared.
         Static SummerStart As Double, SummerEnd As Double, TimeHour As Single
-        Static SumEndDate As Double, OctoberJD As Double, SeptemberJD As Double
+        Static SumStartDate As Double, OctoberJD As Double, SeptemberJD As Double
         Static st, Lhy, Lhm, Lhd, HebYear, HebMonth, HebDay As Int16
         Dim SummerTimeTP As New CSS.PlaceProperties
         SummerTimeTP.nTimeZone = TP.nTimeZone : SummerTimeTP.nSummer = 0
         Dim HasTime As Boolean
         Dim JDTemp As Double
-        Dim HebDate As CSS.Civil_Date
+        Dim CivDate As CSS.Civil_Date
         Dim HebrewDt As CSS.Hebrew_Date
 
         If JD = 0 Then AutoSummerTime = 0 : Exit Function
         NJDTLD(JD, TP.nTimeZone, 0, Lhy, Lhm, Lhd, TimeHour)
         Select Case TP.sRegion
             Case "US", "Canada"
-                LDTNJD(SumEndDate, TP.nTimeZone, 0, Lhy, 3, 1, 2)
-                st = JdToDay(SumEndDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
+                LDTNJD(SumStartDate, TP.nTimeZone, 0, Lhy, 3, 1, 2)
+                st = JdToDay(SumStartDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                 ' The date minus (st - 1) is the Sunday on or before 1 March. Adding 14, or 7 when
                 ' 1 March is itself a Sunday, gives the second Sunday of March. Example: 1 March
                 ' 2024 is a Friday (st 6), so 1 March - 5 = 25 Feb, and + 14 = 10 March.
-                If st > 1 Then SummerStart = SumEndDate - st + 1 + 14 Else SummerStart = SumEndDate - st + 1 + 7
+                If st > 1 Then SummerStart = SumStartDate - st + 1 + 14 Else SummerStart = SumStartDate - st + 1 + 7
                 LDTNJD(OctoberJD, TP.nTimeZone, 0, Lhy, 10, 31, 2)
                 st = JdToDay(OctoberJD, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                 ' The last Sunday on or before 31 October, plus 7, is the first Sunday of
                 ' November. Example: 31 Oct 2024 is a Thursday, so 27 Oct + 7 = 3 Nov.
                 SummerEnd = OctoberJD - st + 1 + 7
             Case "Europe"
-                LDTNJD(SumEndDate, TP.nTimeZone, 0, Lhy, 3, 31, 2)
-                st = JdToDay(SumEndDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
+                LDTNJD(SumStartDate, TP.nTimeZone, 0, Lhy, 3, 31, 2)
+                st = JdToDay(SumStartDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                 ' The Sunday on or before 31 March, which is the last Sunday of March; the end
                 ' uses the same step for October.
-                SummerStart = SumEndDate - st + 1
+                SummerStart = SumStartDate - st + 1
                 LDTNJD(OctoberJD, TP.nTimeZone, 0, Lhy, 10, 31, 2)
                 st = JdToDay(OctoberJD, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                 SummerEnd = OctoberJD - st + 1
             Case "Cairo"
-                LDTNJD(SumEndDate, TP.nTimeZone, 0, Lhy, 4, 30, 2)
-                st = JdToDay(SumEndDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
+                LDTNJD(SumStartDate, TP.nTimeZone, 0, Lhy, 4, 30, 2)
+                st = JdToDay(SumStartDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                 ' This is the Friday of the week holding 30 April. It moves back a week when that
                 ' Friday falls after 30 April, giving the last Friday of April. A Saturday 30
                 ' April (st 7) gives 29 April.
-                SummerStart = SumEndDate - st + 6
+                SummerStart = SumStartDate - st + 6
                 If st < 6 Then SummerStart = SummerStart - 7
                 LDTNJD(SeptemberJD, TP.nTimeZone, 0, Lhy, 9, 30, 2)
                 st = JdToDay(SeptemberJD, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
@@ -308,14 +308,14 @@ L0:
                 HasTime = True
                 Select Case HasTime
                     Case True
-                        HebDate = JdToCivilDate(JD, SummerTimeTP.nTimeZone)
-                        JDTemp = CivilDateToJD(CivilDate(HebDate.Year, 3, 31, 2), SummerTimeTP.nTimeZone)
+                        CivDate = JdToCivilDate(JD, SummerTimeTP.nTimeZone)
+                        JDTemp = CivilDateToJD(CivilDate(CivDate.Year, 3, 31, 2), SummerTimeTP.nTimeZone)
                         st = JdToDay(JDTemp, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                         ' 31 March minus (st + 1) is the Friday before the last Sunday of March.
                         ' Example: a Saturday 31 March (st 7) gives 23 March; a Friday (st 6)
                         ' gives 24 March.
                         SummerStart = JDTemp - (st + 1)
-                        JDTemp = CivilDateToJD(CivilDate(HebDate.Year, 10, 31, 2), SummerTimeTP.nTimeZone)
+                        JDTemp = CivilDateToJD(CivilDate(CivDate.Year, 10, 31, 2), SummerTimeTP.nTimeZone)
                         st = JdToDay(JDTemp, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                         SummerEnd = JDTemp - st + 1
                     Case False
@@ -335,13 +335,13 @@ L0:
                         Else
                             Select Case NewIsraelSummerTime
                                 Case True
-                                    HebDate = JdToCivilDate(JD, SummerTimeTP.nTimeZone)
-                                    JDTemp = CivilDateToJD(CivilDate(HebDate.Year, 3, 31, 2), SummerTimeTP.nTimeZone)
+                                    CivDate = JdToCivilDate(JD, SummerTimeTP.nTimeZone)
+                                    JDTemp = CivilDateToJD(CivilDate(CivDate.Year, 3, 31, 2), SummerTimeTP.nTimeZone)
 
                                     st = JdToDay(JDTemp, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                                     SummerStart = JDTemp - (st + 1)
 
-                                    JDTemp = CivilDateToJD(CivilDate(HebDate.Year, 10, 1, 2), SummerTimeTP.nTimeZone)
+                                    JDTemp = CivilDateToJD(CivilDate(CivDate.Year, 10, 1, 2), SummerTimeTP.nTimeZone)
                                     st = JdToDay(JDTemp, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                                     SummerEnd = JDTemp - st + 8
                                     HebrewDt = JdToHebDate(SummerEnd, SummerTimeTP.nTimeZone)
@@ -363,8 +363,8 @@ L0:
     End Function
     Public Function AutoSummerTimeOLD(ByVal JD As Double, ByVal TP As CSS.PlaceProperties) As Int16
         Static SummerStart As Double, SummerEnd As Double, TimeHour As Single
-        Static SumEndDate As Double, OctoberJD As Double, SeptemberJD As Double
-        Static st, Lhy, Lhm, Lhd, NewYear, NewMonth, NewDay As Int16
+        Static SumStartDate As Double, OctoberJD As Double, SeptemberJD As Double
+        Static st, Lhy, Lhm, Lhd, HebYear, HebMonth, HebDay As Int16
         Dim SummerTimeTP As New CSS.PlaceProperties
         SummerTimeTP.nTimeZone = TP.nTimeZone : SummerTimeTP.nSummer = 0
         Dim HasTime As Boolean = True
@@ -375,23 +375,23 @@ L0:
         NJDTLD(JD, TP.nTimeZone, 0, Lhy, Lhm, Lhd, TimeHour)
         Select Case TP.sRegion
             Case "US", "Canada"
-                LDTNJD(SumEndDate, TP.nTimeZone, 0, Lhy, 3, 1, 2)
-                st = JdToDay(SumEndDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
-                If st > 1 Then SummerStart = SumEndDate - st + 1 + 14 Else SummerStart = SumEndDate - st + 1 + 7
+                LDTNJD(SumStartDate, TP.nTimeZone, 0, Lhy, 3, 1, 2)
+                st = JdToDay(SumStartDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
+                If st > 1 Then SummerStart = SumStartDate - st + 1 + 14 Else SummerStart = SumStartDate - st + 1 + 7
                 LDTNJD(OctoberJD, TP.nTimeZone, 0, Lhy, 10, 31, 2)
                 st = JdToDay(OctoberJD, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                 SummerEnd = OctoberJD - st + 1 + 7
             Case "Europe"
-                LDTNJD(SumEndDate, TP.nTimeZone, 0, Lhy, 3, 31, 2)
-                st = JdToDay(SumEndDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
-                SummerStart = SumEndDate - st + 1
+                LDTNJD(SumStartDate, TP.nTimeZone, 0, Lhy, 3, 31, 2)
+                st = JdToDay(SumStartDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
+                SummerStart = SumStartDate - st + 1
                 LDTNJD(OctoberJD, TP.nTimeZone, 0, Lhy, 10, 31, 2)
                 st = JdToDay(OctoberJD, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                 SummerEnd = OctoberJD - st + 1
             Case "Cairo"
-                LDTNJD(SumEndDate, TP.nTimeZone, 0, Lhy, 4, 30, 2)
-                st = JdToDay(SumEndDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
-                SummerStart = SumEndDate - st + 6
+                LDTNJD(SumStartDate, TP.nTimeZone, 0, Lhy, 4, 30, 2)
+                st = JdToDay(SumStartDate, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
+                SummerStart = SumStartDate - st + 6
                 If st < 6 Then SummerStart = SummerStart - 7
                 LDTNJD(SeptemberJD, TP.nTimeZone, 0, Lhy, 9, 30, 2)
                 st = JdToDay(SeptemberJD, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
@@ -408,13 +408,13 @@ L0:
                 Exit Function
             Case "Israel"
                 If NewIsraelSummerTime = 0 Then
-                    NJDTHD(JD, TP.nTimeZone, 0, NewYear, NewMonth, NewDay, TimeHour)
-                    Lhy = NewYear - 3760
+                    NJDTHD(JD, TP.nTimeZone, 0, HebYear, HebMonth, HebDay, TimeHour)
+                    Lhy = HebYear - 3760
                     LDTNJD(JDTemp, TP.nTimeZone, 0, Lhy, 4, 2, 2)
                     st = JdToDay(JDTemp, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                     SummerStart = JDTemp - st + 6
                     If st <= 6 Then SummerStart = SummerStart - 7
-                    HebDate = HebrewDate(NewYear, 1, 10, 2)
+                    HebDate = HebrewDate(HebYear, 1, 10, 2)
                     JDTemp = HebDateToJd(HebDate, SummerTimeTP.nTimeZone)
                     st = JdToDay(JDTemp, SummerTimeTP.nSummer + SummerTimeTP.nTimeZone)
                     SummerEnd = JDTemp - st + 1
@@ -544,32 +544,32 @@ L0:
         Return CInt(Int(DayOfTheYear / 7))
     End Function
     Public Function Ldate(ByVal JD As Double, ByVal TimeZone As Single, ByVal Summer As Int16, Optional ByVal Format As String = "") As String
-        Dim str50 As String, str As String, Ly As Int16, Lhs As Single, Lm As Int16, Ld As Int16
+        Dim MonthNamesStr As String, str As String, Ly As Int16, Lhs As Single, Lm As Int16, Ld As Int16
         NJDTLD(JD, TimeZone, Summer, Ly, Lm, Ld, Lhs)
-        str50 = " DEC NOV OCT SEP AUG JUL JUN MAY APR MAR FEB JAN"
+        MonthNamesStr = " DEC NOV OCT SEP AUG JUL JUN MAY APR MAR FEB JAN"
 
         str = Ld.ToString
         ' The list is stored backwards so that 50 - Lm * 4 points into it: Lm 1 gives position 46,
         ' "JAN", and Lm 12 gives 2, "DEC".
-        Dim str2 As String = Mid(str50, 50 - Lm * 4, 3)
-        Dim str3 As String = Ly.ToString
+        Dim MonthStr As String = Mid(MonthNamesStr, 50 - Lm * 4, 3)
+        Dim YearStr As String = Ly.ToString
         Select Case Format
             Case "dd/mmm/yyyy"
-                Ldate = str & "/" & str2 & "/" & str3
+                Ldate = str & "/" & MonthStr & "/" & YearStr
             Case "dd/mmm"
-                Ldate = str & "/" & str2
+                Ldate = str & "/" & MonthStr
             Case "mmm/dd/yyyy"
-                Ldate = str2 & "/" & str & "/" & str3
+                Ldate = MonthStr & "/" & str & "/" & YearStr
             Case "mmm/dd"
-                Ldate = str2 & "/" & str
+                Ldate = MonthStr & "/" & str
             Case "mmm/yyyy"
-                Ldate = str2 & " " & str3
+                Ldate = MonthStr & " " & YearStr
             Case Else
                 ' The default format is dd-mm-yyyy with day and month padded, e.g. 5 March 2024
                 ' gives "05-03-2024". The named formats leave the day unpadded.
-                str2 = Lm.ToString : If Lm < 10 Then str2 = "0" & str2
+                MonthStr = Lm.ToString : If Lm < 10 Then MonthStr = "0" & MonthStr
                 If Ld < 10 Then str = "0" & str
-                Ldate = str & "-" & str2 & "-" & str3
+                Ldate = str & "-" & MonthStr & "-" & YearStr
         End Select
     End Function
     Friend Function JDg(ByVal Ly As Int16, ByVal Lm As Int16, ByVal Ld As Int16) As Double
@@ -641,8 +641,8 @@ L0:
     Public Function LmonthNameEng(ByVal l As Int16) As String
         ' Month 13 returns empty text before the reverse lookup used in Ldate.
         If l = 13 Then Return ""
-        Const str1 As String = " Dec Nov Oct Sep Aug Jul Jun May Apr Mar Feb Jan"
-        Return Mid(str1, 50 - l * 4, 3)
+        Const MonthNamesStr As String = " Dec Nov Oct Sep Aug Jul Jun May Apr Mar Feb Jan"
+        Return Mid(MonthNamesStr, 50 - l * 4, 3)
     End Function
     Public Function ConvertLmonthNameEng_To_Num(ByVal LmonthStr As String) As Int16
         For i As Int16 = 1 To 12
@@ -703,11 +703,11 @@ L0:
     Friend Function Tokatzinski(ByVal Lm As Integer, ByVal Ld As Integer, ByVal SummerTime As Boolean, ByVal ViewOptionProperty As String) As String
         Static tokDate(12, 31, 11) As String
         Dim str As String, D As Date
-        Dim i As Integer, k As Integer, m1 As Integer
+        Dim i As Integer, k As Integer, ColonPos As Integer
         Dim Ly2, Lm2, Ld2 As Integer
         Dim tt As Double, ts As Double, td As Single, dt() As String, fields() As String
         Static FirstRun As Boolean = False
-        Dim StrArr(6) As String
+        Dim LastHour(6) As String
 
         On Error GoTo 0
         Tokatzinski = ""
@@ -735,10 +735,10 @@ L0:
                 For i = 1 To 6
                     tokDate(Lm2, Ld2, i) = fields(4 + i)
                     If Len(tokDate(Lm2, Ld2, i)) = 1 Then tokDate(Lm2, Ld2, i) = "0" & tokDate(Lm2, Ld2, i)
-                    m1 = InStr(tokDate(Lm2, Ld2, i), ":")
+                    ColonPos = InStr(tokDate(Lm2, Ld2, i), ":")
                     ' A value without ':' takes the hour last seen in the same column. After
                     ' "5:12", "14" becomes "5:14", and "7" first becomes "07" and then "5:07".
-                    If m1 > 0 Then StrArr(i) = Left(tokDate(Lm2, Ld2, i), m1 - 1) Else tokDate(Lm2, Ld2, i) = StrArr(i) & ":" & tokDate(Lm2, Ld2, i)
+                    If ColonPos > 0 Then LastHour(i) = Left(tokDate(Lm2, Ld2, i), ColonPos - 1) Else tokDate(Lm2, Ld2, i) = LastHour(i) & ":" & tokDate(Lm2, Ld2, i)
                 Next i
             Next k
             ' 29 February is not among those 365 days, so it gets fixed values here. Sunset (index
