@@ -781,7 +781,7 @@ L0:
     Private Function JdToZmanHebrew(ByVal JD As Double, ByVal TP As CSS.PlaceProperties, ByVal ViewOptionProperty As String, ByVal Details As String, ByVal TextLanguage As Byte, ByVal SelNusach As String) As String
         Dim Lhy, Lhm, Lhd As Int16, H As Single
         Dim BearNoGGimAndDay, s, s1, s2, s3, NoSead, HebMonthDateStr As String
-        Dim li, st As Int16, thd As CSS.Hebrew_Date
+        Dim OmerDay, st As Int16, thd As CSS.Hebrew_Date
         Dim MoladYear, MoladMonth, MoladDay As Int16
         BearNoGGimAndDay = ""
         NoSead = ""
@@ -873,7 +873,7 @@ L0:
                 ' One day is subtracted so that 1 Tishrei counts as day 1. Both JDs carry the same
                 ' hour H, so the difference is whole days.
                 JDYearStart = HebDateToJd(HebrewDate(Lhy, 1, 1, H), TimeZone + Summer) : JDYearStart = JDYearStart - 1
-                Dim i22 As Int32 = CInt(JD - JDYearStart) : HebMonthDateStr = i22.ToString
+                Dim DayOfYear As Int32 = CInt(JD - JDYearStart) : HebMonthDateStr = DayOfYear.ToString
             Case "Day of month"
                 NJDTHD(JD, TimeZone, Summer, Lhy, Lhm, Lhd, H)
                 If TextLanguage = 1 Or TextLanguage = LanguageField.LoazHebrew Then
@@ -897,8 +897,8 @@ L0:
             Case "Day && Month"
                 HebMonthDateStr = HebDate(JD, TP, 1)
             Case "Day && Month && Year"
-                Dim hl As String = HebDate(JD, TP, 0) : hl = hl.Replace("ה׳ת", "ת")
-                HebMonthDateStr = hl
+                Dim HebDateStr As String = HebDate(JD, TP, 0) : HebDateStr = HebDateStr.Replace("ה׳ת", "ת")
+                HebMonthDateStr = HebDateStr
             Case "Heb Month && Year"
                 HebMonthDateStr = Heb_Month_a_Year(JD, TP)
             Case "Day of week"
@@ -912,7 +912,7 @@ L0:
                 ' from one week later.
                 If s1 = "חג" Or s1 = "חוה^מ" Then
                     JD = JD + 7
-                    If thd.Month = 1 And (thd.Day > 10 Or thd.Day >= 15 And thd.Day <= 21) Then HebMonthDateStr = "וזאת הברכה" Else P = JdToZman(JD, TP, "Hebrew/Parasha", TextLanguage, SelNusach, Details, False) : HebMonthDateStr = P
+                    If thd.Month = 1 And (thd.Day > 10 Or thd.Day >= 15 And thd.Day <= 21) Then HebMonthDateStr = "וזאת הברכה" Else HebMonthDateStr = JdToZman(JD, TP, "Hebrew/Parasha", TextLanguage, SelNusach, Details, False)
                 Else
                     HebMonthDateStr = ""
                 End If
@@ -934,31 +934,30 @@ L0:
                 Dim TJd As Double = HebDateToJd(thd, TP.nSummer + TP.nTimeZone)
                 ' "Before" reads the parasha of the week before the 13th birthday.
                 If ViewOptionProperty = "Bar Mitzva Before" Then TJd = TJd - 7
-                Dim ps As String = JdToZman(TJd, TP, "Hebrew/Parasha", TextLanguage, SelNusach, Details, False)
-                HebMonthDateStr = ps
+                HebMonthDateStr = JdToZman(TJd, TP, "Hebrew/Parasha", TextLanguage, SelNusach, Details, False)
             Case "Parasha"
                 st = JdToDay(JD, TP.nSummer + TP.nTimeZone) : NJDTHD(JD, TimeZone, Summer, Lhy, Lhm, Lhd, H)
                 thd.Day = Lhd : thd.Hours = H : thd.Month = Lhm : thd.Year = Lhy
-                Dim str12 As String = Parasha(thd, IsChool(TP))
-                Dim TF As Boolean = False
-                If TF Then
-                    str12 = str12.Replace("ואתחנן", "ואתחנן שבת נחמו")
-                    str12 = str12.Replace("שובה", "שבת שובה")
-                    str12 = str12.Replace("חנוכה", "שבת חנוכה")
-                    str12 = str12.Replace("שירה", "שבת שירה")
-                    str12 = str12.Replace("שקלים", "שבת שקלים")
-                    str12 = str12.Replace("זכור", "שבת זכור")
-                    str12 = str12.Replace("פרה", "שבת פרה")
-                    str12 = str12.Replace("החודש", "שבת החודש")
-                    str12 = str12.Replace("הגדול", "שבת הגדול")
-                    str12 = str12.Replace("חזון", "שבת חזון")
+                Dim ParashaStr As String = Parasha(thd, IsChool(TP))
+                Dim WithShabatNames As Boolean = False
+                If WithShabatNames Then
+                    ParashaStr = ParashaStr.Replace("ואתחנן", "ואתחנן שבת נחמו")
+                    ParashaStr = ParashaStr.Replace("שובה", "שבת שובה")
+                    ParashaStr = ParashaStr.Replace("חנוכה", "שבת חנוכה")
+                    ParashaStr = ParashaStr.Replace("שירה", "שבת שירה")
+                    ParashaStr = ParashaStr.Replace("שקלים", "שבת שקלים")
+                    ParashaStr = ParashaStr.Replace("זכור", "שבת זכור")
+                    ParashaStr = ParashaStr.Replace("פרה", "שבת פרה")
+                    ParashaStr = ParashaStr.Replace("החודש", "שבת החודש")
+                    ParashaStr = ParashaStr.Replace("הגדול", "שבת הגדול")
+                    ParashaStr = ParashaStr.Replace("חזון", "שבת חזון")
                 End If
                 Select Case TextLanguage
 
-                    Case LanguageField.Israel : str12 = ChangeParashaName(str12, False)
-                    Case LanguageField.LoazEnglish : str12 = ParashaEng(thd, IsChool(TP))
+                    Case LanguageField.Israel : ParashaStr = ChangeParashaName(ParashaStr, False)
+                    Case LanguageField.LoazEnglish : ParashaStr = ParashaEng(thd, IsChool(TP))
                 End Select
-                HebMonthDateStr = str12
+                HebMonthDateStr = ParashaStr
             Case "Sefirat Haomer"
                 NJDTHD(JD, TimeZone, Summer, Lhy, Lhm, Lhd, H)
                 ' In a leap year every month after 6 moves down one, so months 6 and 7 both become
@@ -970,18 +969,18 @@ L0:
                     Select Case Lhm
                         ' Day count examples: 16 Nisan is 1, 1 Iyar is 16, and 5 Sivan is 5 + 44 =
                         ' 49.
-                        Case Is = 7 : li = Lhd - 15
-                        Case Is = 8 : li = Lhd + 15
-                        Case Is = 9 : li = (Lhd + 15 + 29)
+                        Case Is = 7 : OmerDay = Lhd - 15
+                        Case Is = 8 : OmerDay = Lhd + 15
+                        Case Is = 9 : OmerDay = (Lhd + 15 + 29)
                     End Select
                     Select Case Details
-                        Case "DaysAndWords" : HebMonthDateStr = Gim(li, True) & " לעומר"
-                        Case "NumOnly" : HebMonthDateStr = li.ToString
+                        Case "DaysAndWords" : HebMonthDateStr = Gim(OmerDay, True) & " לעומר"
+                        Case "NumOnly" : HebMonthDateStr = OmerDay.ToString
                         Case "DaysAndWords"
-                            s = SphiratHaomer(li, SelNusach)
+                            s = SphiratHaomer(OmerDay, SelNusach)
                             Select Case SelNusach
                                 Case "ספרד", "חבד", "ספרדי"
-                                    HebMonthDateStr = s & " (" & Sphirot(li) & ")"
+                                    HebMonthDateStr = s & " (" & Sphirot(OmerDay) & ")"
                                 Case Else : HebMonthDateStr = s
                             End Select
                     End Select
@@ -1014,45 +1013,45 @@ L0:
 
                 NJDTHD(JD, TimeZone, Summer, Lhy, Lhm, Lhd, H)
                 If IsLeap(Lhy) And Lhm > 6 Then Lhm = Lhm - 1
-                Dim ct As Boolean = True
+                Dim SayTachanun As Boolean = True
                 Select Case Lhm - 1
                     Case 0 '######### Tishrei
                         Select Case Lhd
                             Case 9, 11, 12, 13, 14
-                                ct = False
+                                SayTachanun = False
                             Case 23, 24, 25, 26, 27, 28, 29
-                                ct = False
+                                SayTachanun = False
                         End Select
                     Case 2 : Select Case Lhd '####### Kislev
                             Case 25, 26, 27, 28, 29, 30
-                                ct = False
+                                SayTachanun = False
                         End Select
                     Case 3 '####### Tevet
                         ' Month 3 is Kislev. Eight days from 25 Kislev end on 2 Tevet after a
                         ' 30-day Kislev (25-30 plus 1-2) and on 3 Tevet after a 29-day one.
                         Select Case (HebMonthDaysCount(Lhy, 3) - 29)
                             Case Is = 1
-                                If Lhd <= 2 Then ct = False
+                                If Lhd <= 2 Then SayTachanun = False
                             Case Is = 0
-                                If Lhd <= 3 Then ct = False
+                                If Lhd <= 3 Then SayTachanun = False
 
                         End Select
-                    Case 4 : If Lhd = 15 Then ct = False
+                    Case 4 : If Lhd = 15 Then SayTachanun = False
 
                     ' In a leap year, both months 6 and 7 reach this case after the shift.
-                    Case 5 : If Lhd = 14 Or Lhd = 15 Then ct = False
+                    Case 5 : If Lhd = 14 Or Lhd = 15 Then SayTachanun = False
                     Case 6 : Select Case Lhd '####### Nisan
                             Case 1 To 14, 22 To 29
-                                ct = False
+                                SayTachanun = False
                         End Select
                     '####### Sivan
-                    Case 8 : If Lhd > 1 And Lhd <= 5 Or Lhd >= 7 And Lhd <= 12 Then ct = False
+                    Case 8 : If Lhd > 1 And Lhd <= 5 Or Lhd >= 7 And Lhd <= 12 Then SayTachanun = False
                     '####### Av
-                    Case 10 : If Lhd = 15 Or Lhd = 9 Then ct = False
+                    Case 10 : If Lhd = 15 Or Lhd = 9 Then SayTachanun = False
 
                 End Select
                 st = JdToDay(JD, TP.nSummer + TP.nTimeZone)
-                If Not ct Then
+                If Not SayTachanun Then
                     ' Shabbat (day 7) gets its own text.
                     If st <> 7 Then HebMonthDateStr = "אין אומרים תחנון " Else HebMonthDateStr = "אין אומרים צדקתך"
                 Else
@@ -1063,11 +1062,11 @@ L0:
             Case "Tachanun Mincha"
                 NJDTHD(JD, TimeZone, Summer, Lhy, Lhm, Lhd, H)
                 If IsLeap(Lhy) And Lhm > 6 Then Lhm = Lhm - 1
-                Dim ct As Boolean = True
+                Dim SayTachanun As Boolean = True
                 If Lhd = 29 Then
                     Select Case Lhm - 2
-                        Case 0, 2, 3, 4 : ct = False
-                        Case 6, 7, 8, 9, 10 : ct = False
+                        Case 0, 2, 3, 4 : SayTachanun = False
+                        Case 6, 7, 8, 9, 10 : SayTachanun = False
                     End Select
                 End If
                 Select Case Lhm - 1
@@ -1077,17 +1076,17 @@ L0:
                             Case Else
                         End Select
                     Case 2 : Select Case Lhd '###### Kislev
-                            Case 24 : ct = False
+                            Case 24 : SayTachanun = False
                         End Select
-                    Case 4 : If Lhd = 14 Then ct = False
-                    Case 5 : If Lhd = 13 Then ct = False
+                    Case 4 : If Lhd = 14 Then SayTachanun = False
+                    Case 5 : If Lhd = 13 Then SayTachanun = False
                     Case 6
                     Case 8
                     Case 10
-                        If Lhd = 14 Or Lhd = 8 Then ct = False
+                        If Lhd = 14 Or Lhd = 8 Then SayTachanun = False
                 End Select
                 st = JdToDay(JD, TP.nSummer + TP.nTimeZone)
-                If Not ct Then
+                If Not SayTachanun Then
                     If st <> 7 Then HebMonthDateStr = "אין אומרים תחנון במנחה" Else HebMonthDateStr = "אין אומרים צדקתך"
                 Else
                     HebMonthDateStr = ""
@@ -1163,58 +1162,58 @@ L0:
     ''' Password_Is_True is False or JD is exactly -1e-18, and "-" when |JD| ≥ 1e50.
     ''' </summary>
     Public Function JdToZman(ByVal JD As Double, ByVal TP As CSS.PlaceProperties, ByVal SelViewOption As String, Optional ByVal TextLanguage As Byte = 0, Optional ByVal SelNusach As String = "אשכנז", Optional ByVal Details As String = "", Optional ByVal Add_Plus_Minus_Sign As Boolean = False) As String
-        Dim s, str As String, p As Single, tt As String
+        Dim s, str As String, TimeZone As Single, ViewOptionProperty As String
         Dim H As Single, Ld As Int16, Lm As Int16, Ly As Int16
         Dim Summer As Int16, thd As CSS.Hebrew_Date
         Dim HebMonthDateStr, ChoseVeNoSead As String
         If Password_Is_True = False Then JdToZman = "" : Exit Function
-        s = "" : tt = ""
+        s = "" : ViewOptionProperty = ""
         If SelViewOption.Contains("/") = True Then
             Dim SelViewOptionArry() As String = Split(SelViewOption, "/")
-            s = SelViewOptionArry(0) : tt = SelViewOptionArry(1)
+            s = SelViewOptionArry(0) : ViewOptionProperty = SelViewOptionArry(1)
         End If
         If JD = -0.000000000000000001 Then JdToZman = "" : Exit Function
-        HebMonthDateStr = "" : ChoseVeNoSead = "" : JdToZman = "" : p = TP.nTimeZone : Summer = CShort(TP.nSummer)
+        HebMonthDateStr = "" : ChoseVeNoSead = "" : JdToZman = "" : TimeZone = TP.nTimeZone : Summer = CShort(TP.nSummer)
 
         If JD >= 10 ^ 50 Or JD <= -10 ^ 50 Then JdToZman = "-" : Exit Function
         Select Case s
             Case "Tokachinsky"
-                NJDTLD(JD, p, Summer, Ly, Lm, Ld, H)
-                JdToZman = Tokatzinski(Lm, Ld, (TP.nSummer = 1), tt)
+                NJDTLD(JD, TimeZone, Summer, Ly, Lm, Ld, H)
+                JdToZman = Tokatzinski(Lm, Ld, (TP.nSummer = 1), ViewOptionProperty)
 
-            Case "Civil" : JdToZman = JdToZmanCivil(JD, TP, tt, Details, TextLanguage)
+            Case "Civil" : JdToZman = JdToZmanCivil(JD, TP, ViewOptionProperty, Details, TextLanguage)
 
-            Case "Hebrew" : JdToZman = JdToZmanHebrew(JD, TP, tt, Details, TextLanguage, SelNusach)
+            Case "Hebrew" : JdToZman = JdToZmanHebrew(JD, TP, ViewOptionProperty, Details, TextLanguage, SelNusach)
 
             Case "Astronomy"
                 thd = JdToHebDate(JD, TP.nSummer + TP.nTimeZone)
                 Dim J2 As Double = JD + DeltaT(JD) / 86400 : Dim L0m As Double = 0.7275 * MoonParallax(J2, TP) - 0.5667
-                Select Case tt
+                Select Case ViewOptionProperty
                     Case "Moon Rising" 'moon rise hour, must use set rise hour
-                        Dim jrcDate As Double, jrcTime As String, jchtDate As CSS.Hebrew_Date
-                        jrcDate = Set_Rise_JD(JD, TP, "Moon", L0m, "Rising")
+                        Dim RiseJD As Double, RiseTime As String, RiseHebDate As CSS.Hebrew_Date
+                        RiseJD = Set_Rise_JD(JD, TP, "Moon", L0m, "Rising")
                         ' Calling back through the Time group gives the event's local time. It is
                         ' prefixed with the Hebrew day of the event itself, which can differ from
                         ' JD's day.
-                        jrcTime = JdToZman(jrcDate, TP, "Time/24h Closest minute", 0, "אשכנז")
-                        jchtDate = JdToHebDate(jrcDate, TP.nSummer + TP.nTimeZone)
-                        jrcTime = Gim(jchtDate.Day, True) & " " & jrcTime
-                        JdToZman = jrcTime
+                        RiseTime = JdToZman(RiseJD, TP, "Time/24h Closest minute", 0, "אשכנז")
+                        RiseHebDate = JdToHebDate(RiseJD, TP.nSummer + TP.nTimeZone)
+                        RiseTime = Gim(RiseHebDate.Day, True) & " " & RiseTime
+                        JdToZman = RiseTime
                     Case "Moon Setting"
-                        Dim dCvilDate As Double = Set_Rise_JD(JD, TP, "Moon", L0m, "Setting")
-                        Dim dtime As String = JdToZman(dCvilDate, TP, "Time/24h Closest minute", 0, "אשכנז")
-                        Dim dtchtDate As CSS.Hebrew_Date = JdToHebDate(dCvilDate, TP.nSummer + TP.nTimeZone)
-                        dtime = Gim(dtchtDate.Day, True) & " " & dtime
-                        JdToZman = dtime
+                        Dim SetJD As Double = Set_Rise_JD(JD, TP, "Moon", L0m, "Setting")
+                        Dim SetTime As String = JdToZman(SetJD, TP, "Time/24h Closest minute", 0, "אשכנז")
+                        Dim SetHebDate As CSS.Hebrew_Date = JdToHebDate(SetJD, TP.nSummer + TP.nTimeZone)
+                        SetTime = Gim(SetHebDate.Day, True) & " " & SetTime
+                        JdToZman = SetTime
                     Case "Moon Transit"
-                        Dim dtdate As Double = Transit_JD(JD, TP, "Moon", L0m <> 0)
-                        Dim dttime As String = JdToZman(dtdate, TP, "Time/24h Closest minute", 0, "אשכנז")
-                        Dim dtthtDate As CSS.Hebrew_Date = JdToHebDate(dtdate, TP.nSummer + TP.nTimeZone)
-                        dttime = Gim(dtthtDate.Day, True) & " " & dttime
-                        JdToZman = dttime
+                        Dim TransitJD As Double = Transit_JD(JD, TP, "Moon", L0m <> 0)
+                        Dim TransitTime As String = JdToZman(TransitJD, TP, "Time/24h Closest minute", 0, "אשכנז")
+                        Dim TransitHebDate As CSS.Hebrew_Date = JdToHebDate(TransitJD, TP.nSummer + TP.nTimeZone)
+                        TransitTime = Gim(TransitHebDate.Day, True) & " " & TransitTime
+                        JdToZman = TransitTime
 
                     Case "Real Tkufa"
-                        NJDTLD(JD, p, Summer, Ly, Lm, Ld, H)
+                        NJDTLD(JD, TimeZone, Summer, Ly, Lm, Ld, H)
                         Select Case (Lm - 3)
                             Case 0, 3, 6, 9
                                 Dim JDTkufa As Double, TkufaText As String, numTkufa As Int16
@@ -1244,7 +1243,7 @@ L0:
                 Select Case s
                     ' Time of day only: the part of the day since local midnight is added to 1 Jan
                     ' 2000 as hours, and the date is never formatted.
-                    Case "Time" : T1 = New DateTime(2000, 1, 1) : T0 = JD - 0.5 + (p + Summer) / 24.0 : T0 = Fnw1(T0) * 24 : T1 = T1.AddHours(T0)
+                    Case "Time" : T1 = New DateTime(2000, 1, 1) : T0 = JD - 0.5 + (TimeZone + Summer) / 24.0 : T0 = Fnw1(T0) * 24 : T1 = T1.AddHours(T0)
                     Case "CurrentTime" : T1 = Now
                     Case Else
                 End Select
@@ -1252,16 +1251,16 @@ L0:
 
                 Lms = T1.Second
                 str = ""
-                Select Case tt
+                Select Case ViewOptionProperty
 
                     Case "Relative Hour"
                         ' One twelfth of the span between the two base times, shown on 1 Jan 2000
                         ' as H:mm:ss. A 0.5-day span gives 1:00:00.
-                        Dim Noon As Double = CalcBaseTime(JD, TempSunset(), TP), Midnight As Double = CalcBaseTime(JD, TempSunrise(), TP)
+                        Dim SunsetJD As Double = CalcBaseTime(JD, TempSunset(), TP), SunriseJD As Double = CalcBaseTime(JD, TempSunrise(), TP)
                         T1 = New DateTime(2000, 1, 1)
 
 
-                        T1 = T1.AddDays((Noon - Midnight) / 12)
+                        T1 = T1.AddDays((SunsetJD - SunriseJD) / 12)
                         timeFormatStr = "H:mm:ss"
                     Case "12h with seconds" : timeFormatStr = "h:mm:ss"
                     Case "12h Next minute"
@@ -1310,7 +1309,7 @@ L0:
                             Case 38 To 52 : str = "¾"
                             Case 53 To 59 : str = "" : T1 = T1.AddMinutes(1)
                         End Select
-                        Select Case tt
+                        Select Case ViewOptionProperty
                             Case "24h ¼ ½ ¾" : timeFormatStr = "H:mm"
                             Case "12h ¼ ½ ¾" : timeFormatStr = "h:mm"
                         End Select
@@ -1324,7 +1323,7 @@ L0:
                             Case 38 To 52 : str = ":45"
                             Case 53 To 59 : str = ":00" : T1 = T1.AddMinutes(1)
                         End Select
-                        Select Case tt
+                        Select Case ViewOptionProperty
                             Case "24h 15 30 45" : timeFormatStr = "H:mm"
                             Case "12h 15 30 45" : timeFormatStr = "h:mm"
                         End Select
@@ -1332,28 +1331,27 @@ L0:
                 JdToZman = Format(T1, timeFormatStr) & str
 
             Case "Limudim"
-                NJDTLD(JD, p, Summer, Ly, Lm, Ld, H)
+                NJDTLD(JD, TimeZone, Summer, Ly, Lm, Ld, H)
 
-                Select Case tt
+                Select Case ViewOptionProperty
                     Case "Mishna Yomit" : JdToZman = DailyMishnaYomit(JD, TP.nTimeZone + TP.nSummer)
                     Case "Weekly Mishna Yomit" : JdToZman = WeeklyMishnaYomit(JD, False, TP.nTimeZone + TP.nSummer)
                     Case "Weekly Daf Yomi" : JdToZman = WeeklyDafYomi(JD, TP)
                     Case "Daf Yomi Bably"
-                        Dim str92 As CSS.StringAndNumber = DafYomi(JD, TP, True, TextLanguage)
+                        Dim DafYomiResult As CSS.StringAndNumber = DafYomi(JD, TP, True, TextLanguage)
                         ' "-" and the other marker text come back as is, with no page number. For
                         ' LanguageField.Israel the number is passed through Gim.
-                        If str92.Str <> "-" And str92.Str <> "לא נהג" Then
-                            If TextLanguage = LanguageField.Israel Then JdToZman = str92.Str & " " & Gim(str92.Num, True) Else JdToZman = str92.Str & " " & str92.Num.ToString
+                        If DafYomiResult.Str <> "-" And DafYomiResult.Str <> "לא נהג" Then
+                            If TextLanguage = LanguageField.Israel Then JdToZman = DafYomiResult.Str & " " & Gim(DafYomiResult.Num, True) Else JdToZman = DafYomiResult.Str & " " & DafYomiResult.Num.ToString
                         Else
-                            JdToZman = str92.Str
+                            JdToZman = DafYomiResult.Str
                         End If
                     Case "Daf Yerushalmi"
-                        Dim b As String = ""
-                        Dim st1 As CSS.StringAndNumberAndBoolean = DafYomiJerusalme(JD, TP, TextLanguage)
-                        If st1.Str <> "-" And st1.Str <> "לא נהג" Then
-                            If TextLanguage = LanguageField.Israel Then JdToZman = st1.Str & " " & Gim(st1.Num, True) Else JdToZman = st1.Str & " " & st1.Num.ToString
+                        Dim DafYerushalmiResult As CSS.StringAndNumberAndBoolean = DafYomiJerusalme(JD, TP, TextLanguage)
+                        If DafYerushalmiResult.Str <> "-" And DafYerushalmiResult.Str <> "לא נהג" Then
+                            If TextLanguage = LanguageField.Israel Then JdToZman = DafYerushalmiResult.Str & " " & Gim(DafYerushalmiResult.Num, True) Else JdToZman = DafYerushalmiResult.Str & " " & DafYerushalmiResult.Num.ToString
                         Else
-                            b = st1.Str : JdToZman = b
+                            JdToZman = DafYerushalmiResult.Str
                         End If
                 End Select
 
