@@ -59,18 +59,18 @@ Module ModCalculateZmanim
     Public ZmanimTableChangedDll As Boolean
 
     Public Function Real_Sunrise_or_sunset(ByVal TP As PlaceProperties, ByVal JD As Double, ByVal SunMode As String) As Double
-        Dim JD_startPoint, JD_res As Double
+        Dim JD_Rise, JD_res As Double
         Dim SunElv As Single = -0.78311
         Dim StarDt As StarData
-        JD_startPoint = Set_Rise_JD(JD, TP, "Sun", SunElv, "Rising")
-        Dim JD2 = Set_Rise_JD(JD, TP, "Sun", SunElv, "Setting")
+        JD_Rise = Set_Rise_JD(JD, TP, "Sun", SunElv, "Rising")
+        Dim JD_Set = Set_Rise_JD(JD, TP, "Sun", SunElv, "Setting")
         ' DeltaT is in seconds, and dividing by 86400 converts it to days before the Sun's
         ' position is taken at the rising time.
-        Dim JD2a As Double = JD_startPoint + DeltaT(JD_startPoint) / 86400
+        Dim JDE_Rise As Double = JD_Rise + DeltaT(JD_Rise) / 86400
 
         ' The azimuth used for the sunrise correction lookup comes from this rising-time
         ' position; sunset's comes from the position at the setting time.
-        SunData(JD2a, TP, StarDt)
+        SunData(JDE_Rise, TP, StarDt)
 
         Dim Diff_toSet As Double
 
@@ -78,7 +78,7 @@ Module ModCalculateZmanim
             Case Av_Sunrise
                 Diff_toSet = Real_Sunrise_Diff(TP.Seconds_addition_to_Sunrise, StarDt.Azimuth)
             Case Av_Sunset
-                SunData(JD2 + DeltaT(JD2) / 86400, TP, StarDt)
+                SunData(JD_Set + DeltaT(JD_Set) / 86400, TP, StarDt)
                 Diff_toSet = Real_sunset_Diff(TP.Seconds_addition_to_Sunset, StarDt.Azimuth)
         End Select
 
@@ -91,9 +91,9 @@ Module ModCalculateZmanim
 
         Select Case SunMode
             Case Av_Sunrise
-                JD_res = JD_startPoint + Diff_toSet
+                JD_res = JD_Rise + Diff_toSet
             Case Av_Sunset
-                JD_res = JD2 + Diff_toSet
+                JD_res = JD_Set + Diff_toSet
         End Select
 
         Real_Sunrise_or_sunset = JD_res
@@ -223,17 +223,17 @@ Module ModCalculateZmanim
     ''' their day in JD's week.
     ''' </summary>
     Public Sub CalculateZmanim(ByVal JD As Double, ByRef dtZmanim As DataTable, ByVal MasterPlace As PlaceProperties, ByVal dtLocations As DataTable, Optional ByVal Sel_Zman As Int16 = -1)
-        Dim Kind As Int16
-        Dim Hol_Moed_Day As Byte
-        Dim ShiftDay, SundayNum, ThursdayNum, HolMoedEnd As Int16
+        Dim FirstRow As Int16
+        Dim SpecialDay As Byte
+        Dim ShiftDay, SundayNum, ChagDayNum, LastRow As Int16
         Dim dr As DataRow
         If ModFriendVariables.Password_Is_True = False Then Exit Sub
         If Sel_Zman = -1 Then
-            Kind = 0
-            HolMoedEnd = dtZmanim.Rows.Count - 1
+            FirstRow = 0
+            LastRow = dtZmanim.Rows.Count - 1
         Else
-            Kind = Sel_Zman
-            HolMoedEnd = Sel_Zman
+            FirstRow = Sel_Zman
+            LastRow = Sel_Zman
         End If
 
         For i As Int16 = 0 To dtZmanim.Rows.Count - 1
@@ -243,51 +243,51 @@ Module ModCalculateZmanim
             ' value they held before.
             If dr("ZmanDisplay") = True Then
                 ShiftDay = 0
-                ThursdayNum = -1
+                ChagDayNum = -1
                 ' Special_Day 0 (Zman_None) leaves ShiftDay at 0, so the row is calculated for JD
                 ' itself.
-                Hol_Moed_Day = Val(dr("Special_Day").ToString)
-                If Hol_Moed_Day <> Zman_None Then
-                    Dim SunH = JdToDay(JD, MasterPlace.nTimeZone + MasterPlace.nSummer) '0--6
+                SpecialDay = Val(dr("Special_Day").ToString)
+                If SpecialDay <> Zman_None Then
+                    Dim WeekDayNum = JdToDay(JD, MasterPlace.nTimeZone + MasterPlace.nSummer) '0--6
                     ' Searches from today's weekday index (0 to 6) up to the end of the week for
-                    ' the first day that Chag reports as "חג". ThursdayNum then holds that weekday
+                    ' the first day that Chag reports as "חג". ChagDayNum then holds that weekday
                     ' index, or stays -1 if no such day is found.
-                    For j As Int16 = SunH To 6
-                        Dim hd As Hebrew_Date = JdToHebDate(JD - SunH + j, MasterPlace.nTimeZone + MasterPlace.nSummer)
+                    For j As Int16 = WeekDayNum To 6
+                        Dim hd As Hebrew_Date = JdToHebDate(JD - WeekDayNum + j, MasterPlace.nTimeZone + MasterPlace.nSummer)
                         Dim ChagStr As String = Hag(hd.Year, hd.Month, hd.Day, IsChool(MasterPlace))
                         If ChagStr = "חג" Then
-                            ThursdayNum = j
+                            ChagDayNum = j
                             Exit For
                         End If
                     Next
                     ' ShiftDay moves JD to the chosen day of the same week. Erev_Chag is the day
                     ' before the festival day found above. The other cases subtract today's
                     ' weekday index from a fixed day number.
-                    Select Case Hol_Moed_Day
+                    Select Case SpecialDay
                         Case Zman_Sunday
-                            ShiftDay = Hol_Moed_Day - SunH
+                            ShiftDay = SpecialDay - WeekDayNum
                         Case Zman_Monday
-                            ShiftDay = Hol_Moed_Day - SunH
+                            ShiftDay = SpecialDay - WeekDayNum
                         Case Zman_Tuesday
-                            ShiftDay = Hol_Moed_Day - SunH
+                            ShiftDay = SpecialDay - WeekDayNum
                         Case Zman_Wednesday
-                            ShiftDay = Hol_Moed_Day - SunH
+                            ShiftDay = SpecialDay - WeekDayNum
                         Case Zman_Thursday
-                            ShiftDay = Hol_Moed_Day - SunH
+                            ShiftDay = SpecialDay - WeekDayNum
                         Case Zman_Shabat
-                            ShiftDay = 7 - SunH
+                            ShiftDay = 7 - WeekDayNum
                         Case Zman_Erev_Shabat
-                            ShiftDay = 6 - SunH
+                            ShiftDay = 6 - WeekDayNum
                         Case Zman_Chag
-                            ShiftDay = ThursdayNum - SunH
+                            ShiftDay = ChagDayNum - WeekDayNum
                         Case Zman_Erev_Chag
-                            ShiftDay = ThursdayNum - SunH - 1
+                            ShiftDay = ChagDayNum - WeekDayNum - 1
                     End Select
                 End If
 
                 ' -1.0E-18 is the same no-time marker that CalculateZmanFun returns when the day
                 ' filter rejects a row.
-                If (Hol_Moed_Day = Zman_Chag Or Hol_Moed_Day = Zman_Erev_Chag) And ThursdayNum = -1 Then 'אם אותה השבת באותו שבוע הוא לא חול המועד
+                If (SpecialDay = Zman_Chag Or SpecialDay = Zman_Erev_Chag) And ChagDayNum = -1 Then 'אם אותה השבת באותו שבוע הוא לא חול המועד
                     UTtimeArr(i) = -1.0E-18
                 Else
                     CalculateZman(JD + ShiftDay, i, dtZmanim, MasterPlace, dtLocations)
@@ -539,10 +539,10 @@ Module ModCalculateZmanim
         Return RTime
     End Function
     Public Function CalcBaseTime(ByVal JD As Double, ByVal Av As BaseTime, ByVal TP As PlaceProperties) As Double
-        Dim JD_res, Dawn_Num2, Nightfall_Num2, JD_Relative_Dawn, JD_Relative_Nightfall, Transit1, Transit2, TransitM, JD_Mean_Midday, JDC, ShaaZmanit As Double
+        Dim JD_res, DegreesAltitude, Nightfall_Num2, JD_Relative_Dawn, JD_Relative_Nightfall, Transit1, Transit2, TransitM, JD_Mean_Midday, JDC, ShaaZmanit As Double
         Dim SetTime, RiseTime, LastMidnight, NextMidnight, JdMidnight As Double
         Dim Year, Month, Day As Int16
-        Dim Hour, MinuteHour, DecimalSeconds, Num, Num2_8_5, DecimalHeight, Delta_Height As Single
+        Dim Hour, MinuteHour, DecimalSeconds, Num, RiseAltitude, DecimalHeight, Delta_Height As Single
 
         If ModFriendVariables.Password_Is_True = False Then Return JD
         ' When Special_altitude_Sunrise_Sunset is set, the monthly table (index Month - 1, so 0 to
@@ -559,8 +559,8 @@ Module ModCalculateZmanim
                 JD_res = JD
             Case Av_Sunset, Av_Sunrise
 
-                Dim iHeightSun, iHeightSunModify As Single
-                iHeightSunModify = Av.SetOrRiseAltitude
+                Dim iHeightSun, SunAltitude As Single
+                SunAltitude = Av.SetOrRiseAltitude
 
                 If Av.ConsiderLocationAlt = True Then
                     ' The height correction in degrees is 0.0353 × √|height|. A height of 100
@@ -568,10 +568,10 @@ Module ModCalculateZmanim
                     ' argument non-negative. The outer Sign makes a negative height raise the
                     ' target altitude. A height of 0 leaves it unchanged.
                     Delta_Height = Math.Sign(DecimalHeight) * 0.0353 * Math.Sqrt(Math.Sign(DecimalHeight) * DecimalHeight)
-                    iHeightSunModify -= Delta_Height
+                    SunAltitude -= Delta_Height
                 End If
-                RiseTime = Set_Rise_JD(JD, TP, "Sun", iHeightSunModify, "Rising")
-                SetTime = Set_Rise_JD(JD, TP, "Sun", iHeightSunModify, "Setting")
+                RiseTime = Set_Rise_JD(JD, TP, "Sun", SunAltitude, "Rising")
+                SetTime = Set_Rise_JD(JD, TP, "Sun", SunAltitude, "Setting")
 
                 If Av.Type = Av_Sunset Then
                     JD_res = SetTime
@@ -600,7 +600,7 @@ Module ModCalculateZmanim
                 LDTNJD(JdMidnight, TP.nTimeZone, TP.nSummer, Year, Month, Day, Num_Min)
                 ' A SelDllClock of 2 asks AutoSummerTime for the offset at that moment. Any other
                 ' value is used as the offset itself.
-                If SelDllClock = 2 Then
+                If SelDllClock = cClock.Auto Then
                     TP.nSummer = AutoSummerTime(JdMidnight, TP)
                 Else
                     TP.nSummer = SelDllClock
@@ -616,12 +616,12 @@ Module ModCalculateZmanim
             Case Av_Nightfall8٠5º
                 ' The altitude is fixed at -8.5° and Av.SetOrRiseAltitude is not read, so the
                 ' -0.833 set by Temp8_5 has no effect here.
-                Dim iHeightSun As Single = -8.5
+                Dim SunAltitude As Single = -8.5
                 If Av.ConsiderLocationAlt = True Then
                     Delta_Height = Math.Sign(DecimalHeight) * 0.0353 * Math.Sqrt(Math.Sign(DecimalHeight) * DecimalHeight)
-                    iHeightSun -= Delta_Height
+                    SunAltitude -= Delta_Height
                 End If
-                SetTime = Set_Rise_JD(JD, TP, "Sun", iHeightSun, "Setting")
+                SetTime = Set_Rise_JD(JD, TP, "Sun", SunAltitude, "Setting")
 
                 JD_res = SetTime
             Case Av_Dawn
@@ -633,13 +633,13 @@ Module ModCalculateZmanim
                 RiseTime = Set_Rise_JD(JD, TP, "Sun", DawnNum, "Rising")
                 JD_res = RiseTime
             Case Av_Nightfall
-                Dim DawnNum As Single = Av.Num
+                Dim NightfallNum As Single = Av.Num
                 If Av.ConsiderLocationAlt Then
                     Delta_Height = Math.Sign(DecimalHeight) * 0.0353 * Math.Sqrt(Math.Sign(DecimalHeight) * DecimalHeight)
-                    DawnNum -= Delta_Height
+                    NightfallNum -= Delta_Height
                 End If
 
-                SetTime = Set_Rise_JD(JD, TP, "Sun", DawnNum, "Setting")
+                SetTime = Set_Rise_JD(JD, TP, "Sun", NightfallNum, "Setting")
                 JD_res = SetTime
             Case Av_MeanMidday
                 Dim GMmt As Double
@@ -695,16 +695,16 @@ Module ModCalculateZmanim
                 Dim Av_Degrees As BaseTime
                 Av_Degrees = Av
                 Num = Av.Num
-                Num2_8_5 = Av.SetOrRiseAltitude
+                RiseAltitude = Av.SetOrRiseAltitude
                 If Av.ConsiderLocationAlt Then
                     Delta_Height = Math.Sign(TP.iHeight) * 0.0353 * Math.Sqrt(Math.Sign(TP.iHeight) * TP.iHeight)
-                    Num2_8_5 -= Delta_Height
+                    RiseAltitude -= Delta_Height
                 End If
-                Dawn_Num2 = MinuteToDeg(Num, Num2_8_5, 32)
+                DegreesAltitude = MinuteToDeg(Num, RiseAltitude, 32)
                 ' Rise and set both use the same converted altitude, and the type decides which
                 ' one is returned.
-                RiseTime = Set_Rise_JD(JD, TP, "Sun", Dawn_Num2, "Rising")
-                SetTime = Set_Rise_JD(JD, TP, "Sun", Dawn_Num2, "Setting")
+                RiseTime = Set_Rise_JD(JD, TP, "Sun", DegreesAltitude, "Rising")
+                SetTime = Set_Rise_JD(JD, TP, "Sun", DegreesAltitude, "Setting")
                 If Av.Type = Av_Dawn_Minutes_as_Degrees Then
                     JD_res = RiseTime
                 Else
@@ -894,15 +894,15 @@ Module ModCalculateZmanim
         Dim res, BaseJD, JD_StartHour, JD_EndHour As Double
         Dim BaseTime, EndTime, StartTime As New BaseTime
         Dim dr As DataRow
-        Dim LocationBase, Zman_BaseTime As String
-        Dim AdditionZmanhour, RelHoursForDay As Single
+        Dim SpecialLocation, Zman_BaseTime As String
+        Dim FixedMinutes, RelHoursForDay As Single
         Dim TP_Special_Place As New PlaceProperties
         dr = dtZmanim.Rows(SelectTolNum)
 
-        LocationBase = dtZmanim.Rows(SelectTolNum).Item("SpecialLoaction").ToString
+        SpecialLocation = dtZmanim.Rows(SelectTolNum).Item("SpecialLoaction").ToString
         ' A row with SpecialLoaction uses the place named by its sHebName and sRegion. A failed
         ' lookup falls back to PlaceDataByNumber(0).
-        If LocationBase = "True" Then
+        If SpecialLocation = "True" Then
             TP_Special_Place = NameToLocationProperties(dtZmanim.Rows(SelectTolNum).Item("sHebName"), dtZmanim.Rows(SelectTolNum).Item("sRegion").ToString, False, dtLocations)
         Else
             TP_Special_Place = MasterPlace
@@ -932,12 +932,12 @@ Module ModCalculateZmanim
                 EndTime.JD = CalcBaseTime(JD, EndTime, TP_Special_Place)
                 StartTime.JD = CalcBaseTime(JD, StartTime, TP_Special_Place)
             End If
-            AdditionZmanhour = CSng(dtZmanim.Rows(SelectTolNum).Item("FixedMinutesAddition"))
+            FixedMinutes = CSng(dtZmanim.Rows(SelectTolNum).Item("FixedMinutesAddition"))
             ' A zero divisor is rewritten to 1 in the table row itself, which changes dtZmanim.
             If dtZmanim.Rows(SelectTolNum).Item("RelHoursForDay") = 0 Then dtZmanim.Rows(SelectTolNum).Item("RelHoursForDay") = 1
             BaseJD = BaseTime.JD
             ' FixedMinutesAddition is in minutes, so 18 adds 18 / 1440 = 0.0125 day.
-            res = BaseJD + (AdditionZmanhour) / 1440
+            res = BaseJD + (FixedMinutes) / 1440
             If dtZmanim.Rows(SelectTolNum).Item("RelativeHoursAddition") <> 0 Then
                 ' Relative hours split the span from Start to End into RelHoursForDay parts. From
                 ' 06:00 to 18:00 with 12 parts each unit is one hour, so an addition of 3 adds
