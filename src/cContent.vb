@@ -96,9 +96,9 @@ AddColumn:
                 ' A row marked SpecialLoaction is timed for its own named place rather than
                 ' TP.
                 If CD = "True" Then TX = NameToLocationProperties(dtZmanim.Rows(ZR)("sHebName"), dtZmanim.Rows(ZR)("sRegion").ToString, False, dtLocations)
-                ' SelDllClock = 2 picks the summer offset per date. Any other value is used as
+                ' SelDllClock = cClock.Auto picks the summer offset per date. Any other value is used as
                 ' nSummer directly, and sSummerClockName reads 0 as winter and 1 as summer.
-                If SelDllClock = 2 Then
+                If SelDllClock = cClock.Auto Then
                     TX.nSummer = AutoSummerTime(NJD, TX)
                 Else
                     TX.nSummer = SelDllClock
@@ -156,7 +156,7 @@ AddColumn:
                         Dim sDetails As String = dtZmanim.Rows(ZR)("Details").ToString
                         ' The offset is taken at the zman's own UT instant, so a time on a
                         ' clock-change day gets the offset in force at that moment.
-                        If SelDllClock = 2 Then
+                        If SelDllClock = cClock.Auto Then
                             TX.nSummer = AutoSummerTime(UTtimeArr(ZR), TX)
                         Else
                             TX.nSummer = SelDllClock
@@ -210,7 +210,7 @@ AddColumn:
             ' Each day is taken at noon, so an offset one hour off cannot move it to another
             ' date. The offset used here is the one left by the previous day.
             Dim NJD1 As Double = HebDateToJd(HebrewDate(Year, Hmonth, HD, 12), TP.nTimeZone + TP.nSummer)
-            If SelDllClock = 2 Then
+            If SelDllClock = cClock.Auto Then
                 TP.nSummer = AutoSummerTime(NJD1, TP)
             Else
                 TP.nSummer = SelDllClock
@@ -253,7 +253,7 @@ AddColumn:
             DT.TableName = Gim(Year) & " "
             DT.TableName = DT.TableName & Mid(dtZmanim.TableName, 1, 10) & " " & TP.HebName
         End If
-        If SelDllClock = 2 Then
+        If SelDllClock = cClock.Auto Then
             If TextLanguage <> 1 Then
                 DT.TableName = DT.TableName & " Summer & Winter Time"
             Else
@@ -289,7 +289,7 @@ AddColumn:
                 Msg = Msg & "/" & Gim(Year)
                 DT.Rows(RowOfDataTable - 1).Item(0) = Msg
                 NJD1 = HebDateToJd(HebrewDate(Year, HM, DH, 12), TP.nTimeZone + TP.nSummer)
-                If SelDllClock = 2 Then
+                If SelDllClock = cClock.Auto Then
                     TP.nSummer = AutoSummerTime(NJD1, TP)
                 Else
                     TP.nSummer = SelDllClock
@@ -350,7 +350,7 @@ AddColumn:
             DT.TableName = DT.TableName & "ע״פ לוח " & dtZmanim.TableName & " ל" & TP.HebName
         End If
 
-        If SelDllClock = 2 Then
+        If SelDllClock = cClock.Auto Then
             If TextLanguage <> 1 Then
                 DT.TableName = DT.TableName & " Summer & Winter Time"
             Else
@@ -382,7 +382,7 @@ AddColumn:
             If (Not onlyShabatot) Or (JdToDay(NJD1, TP.nTimeZone + TP.nSummer) = 7) Then
                 DT.Rows.Add()
                 RowOfDataTable = RowOfDataTable + 1
-                If SelDllClock = 2 Then
+                If SelDllClock = cClock.Auto Then
                     TP.nSummer = AutoSummerTime(NJD, TP)
                 Else
                     TP.nSummer = SelDllClock
@@ -424,7 +424,7 @@ AddColumn:
                 .TableName = "שנת " & Year.ToString & " "
                 .TableName = .TableName & "ע״פ לוח " & dtZmanim.TableName & " ל" & TP.HebName
             End If
-            If SelDllClock = 2 Then
+            If SelDllClock = cClock.Auto Then
                 If TextLanguage <> 1 Then
                     .TableName = .TableName & " Summer & Winter Time"
                 Else
@@ -454,7 +454,7 @@ AddColumn:
                     .Rows(RowOfDataTable - 1).Item(0) = Format(DL, "00") & "/" & LmonthNameEng(MN)
                     ' LDTNJD writes the noon Julian day of this civil date into NJD1.
                     LDTNJD(NJD1, TP.nTimeZone, TP.nSummer, Year, MN, DL, 12)
-                    If SelDllClock = 2 Then
+                    If SelDllClock = cClock.Auto Then
                         TP.nSummer = AutoSummerTime(NJD1, TP)
                     Else
                         TP.nSummer = SelDllClock
@@ -510,7 +510,7 @@ AddColumn:
             DT.Rows.Add()
             DT.Rows(M - 1)(0) = WeekDayNameLang(M, TextLanguage)
             TD = Sunday + M - 1
-            If SelDllClock = 2 Then
+            If SelDllClock = cClock.Auto Then
                 TP.nSummer = AutoSummerTime(NJD, TP)
             Else
                 TP.nSummer = SelDllClock
@@ -543,7 +543,7 @@ AddColumn:
             Else
                 TX = SP
             End If
-            If SelDllClock = 2 Then
+            If SelDllClock = cClock.Auto Then
                 TX.nSummer = AutoSummerTime(UTtimeArr(Msg), TX)
             Else
                 TX.nSummer = SelDllClock
@@ -1002,7 +1002,7 @@ AddColumn:
             DT.Rows.Add()
             DT.Rows(DL - 1)(0) = DL
             LDTNJD(NJD1, TP.nTimeZone, TP.nSummer, sYear, sMonth, DL, 12)
-            If SelDllClock = 2 Then
+            If SelDllClock = cClock.Auto Then
                 TP.nSummer = AutoSummerTime(NJD1, TP)
             Else
                 TP.nSummer = SelDllClock
@@ -1058,7 +1058,7 @@ AddColumn:
                 sShabatot = "Parasha"
             End If
             SetColumnsTable(DT, dtZmanim, sShabatot)
-            If SelDllClock = 2 Then
+            If SelDllClock = cClock.Auto Then
                 If TextLanguage <> 1 Then
                     DT.TableName = DT.TableName & " Summer & Winter Time"
                 Else
@@ -1257,7 +1257,7 @@ AddColumn:
                                     HGT.ConsiderLocationAlt = False
                             End Select
 
-                            If SelDllClock = 2 Then
+                            If SelDllClock = cClock.Auto Then
                                 PP.nSummer = AutoSummerTime(NJD1, PP)
                             Else
                                 PP.nSummer = SelDllClock
@@ -1350,7 +1350,7 @@ AddColumn:
         Dim Mn As Single
         Dim sDay As String
         Dim DT As New DataTable, CP As Integer
-        If SelDllClock = 2 Then TP.nSummer = AutoSummerTime(JD, TP) Else TP.nSummer = SelDllClock
+        If SelDllClock = cClock.Auto Then TP.nSummer = AutoSummerTime(JD, TP) Else TP.nSummer = SelDllClock
         With DT
             .Columns.Add(" ")
             .Columns.Add("  ")
@@ -1506,7 +1506,7 @@ AddColumn:
             Else
                 TX = SP
             End If
-            If SelDllClock = 2 Then
+            If SelDllClock = cClock.Auto Then
                 TX.nSummer = AutoSummerTime(UTtimeArr(MS), TX)
             Else
                 TX.nSummer = SelDllClock
