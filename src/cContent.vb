@@ -336,8 +336,8 @@ AddColumn:
         ' Returns Nothing unless Password equals this method's constant.
         If Password <> 5629499534213120 Then Return Nothing
         Dim sHebrewYear As Short, sHebrewMonth As Short, sHebrewDay As Short
-        Dim ShortYear As Single, NJD1 As Double, MZ As Hebrew_Date
-        NJDTHD(NJD, TP.nTimeZone, TP.nSummer, sHebrewYear, sHebrewMonth, sHebrewDay, ShortYear)
+        Dim Hour As Single, NJD1 As Double, MZ As Hebrew_Date
+        NJDTHD(NJD, TP.nTimeZone, TP.nSummer, sHebrewYear, sHebrewMonth, sHebrewDay, Hour)
         MZ.Year = sHebrewYear
         MZ.Month = sHebrewMonth
         MZ.Day = sHebrewDay
@@ -369,9 +369,9 @@ AddColumn:
             Msg = "Num"
         End If
         SetColumnsTable(DT, dtZmanim, Msg)
-        Dim JD1 As Short
+        Dim WeekDayNum As Short
 
-        JD1 = JdToDay(NJD, TP.nTimeZone + TP.nSummer)
+        WeekDayNum = JdToDay(NJD, TP.nTimeZone + TP.nSummer)
         RowOfDataTable = 0
         Dim j As Integer
         For j = 1 To SomeDays
@@ -414,8 +414,8 @@ AddColumn:
         ' uses.
         If Password <> 9007199254740992 Then Return Nothing
         Dim MZ As Short
-        Dim Shanang As Single, Day As Short, Month As Short
-        NJDTLD(NJD, TP.nTimeZone, TP.nSummer, Year, Month, Day, Shanang)
+        Dim Hour As Single, Day As Short, Month As Short
+        NJDTLD(NJD, TP.nTimeZone, TP.nSummer, Year, Month, Day, Hour)
         With DT
             If TextLanguage <> 1 Then
                 .TableName = Str(Year) & " "
@@ -478,11 +478,11 @@ AddColumn:
         ' Returns Nothing unless Password equals the constant shared with
         ' Content_GregorianYear.
         If Password <> 9007199254740992 Then Return Nothing
-        Dim TD As Double, MD As Short
+        Dim DayJD As Double, MD As Short
         Dim HYear As Short, HMonth As Short, HDay As Short
-        Dim juldays As Single, MZ As Hebrew_Date
+        Dim Hour As Single, MZ As Hebrew_Date
         Dim sParasha As String
-        NJDTHD(NJD, TP.nTimeZone, TP.nSummer, HYear, HMonth, HDay, juldays)
+        NJDTHD(NJD, TP.nTimeZone, TP.nSummer, HYear, HMonth, HDay, Hour)
         MZ.Year = HYear
         MZ.Month = HMonth
         MZ.Day = HDay
@@ -509,14 +509,14 @@ AddColumn:
         For M = 1 To 7
             DT.Rows.Add()
             DT.Rows(M - 1)(0) = WeekDayNameLang(M, TextLanguage)
-            TD = Sunday + M - 1
+            DayJD = Sunday + M - 1
             If SelDllClock = cClock.Auto Then
                 TP.nSummer = AutoSummerTime(NJD, TP)
             Else
                 TP.nSummer = SelDllClock
             End If
-            CalculateZmanim(TD, dtZmanim, TP, dtLocations)
-            DataLineCaption(M, dtZmanim, TP, DT, TextLanguage, dtLocations, TD)
+            CalculateZmanim(DayJD, dtZmanim, TP, dtLocations)
+            DataLineCaption(M, dtZmanim, TP, DT, TextLanguage, dtLocations, DayJD)
         Next
         Return DT
     End Function
@@ -534,17 +534,17 @@ AddColumn:
         Dim From_1_to_7 As Boolean
         ' An empty zman list leaves the row untouched.
         If dtZmanim.Rows.Count = 0 Then Exit Sub
-        For Msg As Short = 0 To dtZmanim.Rows.Count - 1
-            Dim dr As DataRow = dtZmanim.Rows(Msg)
+        For ZR As Short = 0 To dtZmanim.Rows.Count - 1
+            Dim dr As DataRow = dtZmanim.Rows(ZR)
             ' The place and offset are chosen for every row, displayed or not, and each row
             ' starts again from SP.
             If dr("SpecialLoaction") Then
-                TX = NameToLocationProperties(dtZmanim.Rows(Msg)("sHebName"), dtZmanim.Rows(Msg)("sRegion").ToString, False, dtLocations)
+                TX = NameToLocationProperties(dtZmanim.Rows(ZR)("sHebName"), dtZmanim.Rows(ZR)("sRegion").ToString, False, dtLocations)
             Else
                 TX = SP
             End If
             If SelDllClock = cClock.Auto Then
-                TX.nSummer = AutoSummerTime(UTtimeArr(Msg), TX)
+                TX.nSummer = AutoSummerTime(UTtimeArr(ZR), TX)
             Else
                 TX.nSummer = SelDllClock
             End If
@@ -558,10 +558,10 @@ AddColumn:
                 ' week's Sunday to its Saturday, or an empty cell when the day fails
                 ' CheckTodayTomorrow.
                 If Not From_1_to_7 Then
-                    sCOL = JdToZman(UTtimeArr(Msg), TX, dr("ViewOption"), TextLanguage, "אשכנז", sDetails)
+                    sCOL = JdToZman(UTtimeArr(ZR), TX, dr("ViewOption"), TextLanguage, "אשכנז", sDetails)
                 Else
                     If CheckTodayTomorrow(Val(dr("Today_Is").ToString), Val(dr("Tommorow_Is").ToString), JdToCivilDate(JD, TX.nSummer + TX.nTimeZone), IsChool(TX), TX.nTimeZone + TX.nSummer) Then
-                        sCOL = From_1_to_7_Fun(JD, Msg, TX, sDetails, dtZmanim, dtLocations, 1)
+                        sCOL = From_1_to_7_Fun(JD, ZR, TX, sDetails, dtZmanim, dtLocations, 1)
                     Else
                         sCOL = ""
                     End If
@@ -593,7 +593,7 @@ AddColumn:
     ''' </summary>
     Public Function Content_RealTkufut(Hyear As Short, TP As PlaceProperties, TextLanguage As Byte) As DataTable
         Dim DT As New DataTable
-        Dim juldays As Short
+        Dim WeekDayNum As Short
         Dim Hdate As String
         Dim sTime As String
         Dim MS As Short
@@ -615,8 +615,8 @@ AddColumn:
             For MS = 0 To 3
                 DT.Rows.Add()
                 ArgTime = TkufaReal(Hyear, MS, TP)
-                juldays = JdToDay(ArgTime, TP.nTimeZone + TP.nSummer)
-                Yom = "יום " & WeekDayNameLang(juldays, 1)
+                WeekDayNum = JdToDay(ArgTime, TP.nTimeZone + TP.nSummer)
+                Yom = "יום " & WeekDayNameLang(WeekDayNum, 1)
                 Hdate = JdToZman(ArgTime, TP, "Hebrew/Day && Month && Year")
                 sLdate = JdToZman(ArgTime, TP, "Civil/Day && Month && Year")
                 sTime = JdToTime(ArgTime, TP.nTimeZone + TP.nSummer, "HH:mm:ss")
@@ -638,7 +638,7 @@ AddColumn:
     Public Function Content_Shemuel_Tkufut(Hyear As Short, TP As PlaceProperties, TextLanguage As Byte) As DataTable
         Dim DT As New DataTable
         Dim ArgTime As Double
-        Dim Jd As Short
+        Dim WeekDayNum As Short
         Dim J As Short
         Dim Hr As Short
         Dim Hdate As String
@@ -667,8 +667,8 @@ AddColumn:
                 TT = CLng(Fnd * 24 * 1080 * 76) Mod 76
                 sTime = Format(Hr, "00 שעות") & " " & Format(J, "0000 חלקים")
                 ' The weekday is taken with a fixed offset of 2, not TP's offsets.
-                Jd = JdToDay(ArgTime + 0.25, 2)
-                Yom = WeekDayNameLang(Jd, 1)
+                WeekDayNum = JdToDay(ArgTime + 0.25, 2)
+                Yom = WeekDayNameLang(WeekDayNum, 1)
                 Hdate = JdToZman(ArgTime + 0.25, TP, "Hebrew/Day && Month && Year")
                 Month = HebMonthName(1, MS * 3 + 1)
                 DT.Rows(MS)(0) = Month
@@ -685,7 +685,7 @@ AddColumn:
     ''' </summary>
     Public Function Content_RavAda_Tkufut(Hyear As Short, TP As PlaceProperties, TextLanguage As Byte) As DataTable
         Dim DT As New DataTable
-        Dim Jd As Short
+        Dim WeekDayNum As Short
         Dim J As Short
         Dim Hr As Short
         Dim Hdate As String
@@ -727,8 +727,8 @@ AddColumn:
                     Hr = 0
                 End If
                 sTime = Format(Hr, "00 שעות") & " " & Format(J, "0000 חלקים") & " " & Format(TT, "00 רגעים")
-                Jd = JdToDay(ArgTime + 0.25, 2)
-                Yom = WeekDayNameLang(Jd, 1)
+                WeekDayNum = JdToDay(ArgTime + 0.25, 2)
+                Yom = WeekDayNameLang(WeekDayNum, 1)
                 Hdate = JdToZman(ArgTime + 0.25, TP, "Hebrew/Day && Month && Year")
                 Month = HebMonthName(1, MS * 3 + 1)
                 DT.Rows(MS)(0) = Month
@@ -896,47 +896,47 @@ AddColumn:
         Dim YearBeg As Double, HD As Hebrew_Date
         ' Month 1 day 1 is the start of the year, at the hour of NJD.
         YearBeg = HebDateToJd(HebrewDate(Year, 1, 1, Hour), TP.nTimeZone + TP.nSummer)
-        Dim Totdays As Double
+        Dim YearEnd As Double
         ' The last day of the year is day 29 of month 13 in a leap year, or of month 12
         ' otherwise.
         If IsLeap(Year) Then
-            Totdays = HebDateToJd(HebrewDate(Year, 13, 29, Hour), TP.nTimeZone + TP.nSummer)
+            YearEnd = HebDateToJd(HebrewDate(Year, 13, 29, Hour), TP.nTimeZone + TP.nSummer)
         Else
-            Totdays = HebDateToJd(HebrewDate(Year, 12, 29, Hour), TP.nTimeZone + TP.nSummer)
+            YearEnd = HebDateToJd(HebrewDate(Year, 12, 29, Hour), TP.nTimeZone + TP.nSummer)
         End If
-        Dim sHmonth As Short
+        Dim CycleYear28 As Short
         Dim Ndiff As Integer = 0
         Dim Msm As String = YearSimanString(Year)
         Dim year2 As String
-        Dim sYear5 As Short
+        Dim CycleYear19 As Short
         ' Position in the 19-year cycle, with remainder 0 shown as 19. For 5784: 5784 mod 19 =
         ' 8.
-        sYear5 = Year Mod 19
-        If sYear5 = 0 Then sYear5 = 19
-        year2 = "שנה " & Gim(CType(Str(sYear5), Short))
+        CycleYear19 = Year Mod 19
+        If CycleYear19 = 0 Then CycleYear19 = 19
+        year2 = "שנה " & Gim(CType(Str(CycleYear19), Short))
         ' Cycle number counted from 1: Int((5784 - 1) / 19) + 1 = 305.
         Year1 = year2 & " במחזור " & Gim(CShort(Str(Int((Year - 1) / 19) + 1)))
         Ndiff = NJD - YearBeg + 1
         SDayBeg = JdToDay(YearBeg, TP.nTimeZone + TP.nSummer)
-        SDayEnd = JdToDay(Totdays, TP.nTimeZone + TP.nSummer)
+        SDayEnd = JdToDay(YearEnd, TP.nTimeZone + TP.nSummer)
         Msg = " יום"
         If Ndiff < 11 Then Msg = " ימים"
         With DT
             Dim sHshana As String
-            Dim sHyear7 As Integer
+            Dim ShmitaYear As Integer
             ' Remainder 0 is taken as the seventh year. 5784 mod 7 = 2 gives year 2.
-            sHyear7 = Year Mod 7
-            If sHyear7 = 0 Then
+            ShmitaYear = Year Mod 7
+            If ShmitaYear = 0 Then
                 sHshana = "שנת השמיטה"
             Else
-                sHshana = "שנה " & Gim(CType(sHyear7, Short)) & " לשמיטה"
+                sHshana = "שנה " & Gim(CType(ShmitaYear, Short)) & " לשמיטה"
             End If
             ' Position in the 28-year cycle, with 0 shown as 28. 5784 mod 28 = 16.
-            sHmonth = Year Mod 28
-            If sHmonth = 0 Then sHmonth = 28
+            CycleYear28 = Year Mod 28
+            If CycleYear28 = 0 Then CycleYear28 = 28
             ' Week count between the Sunday-based weeks of the first and last days. A 354-day
             ' year starting on a Thursday (5) ends on a Sunday (1): (353 + 5 - 1) / 7 = 51.
-            Dim Ni As Short = (Totdays - YearBeg + SDayBeg - SDayEnd) / 7
+            Dim Ni As Short = (YearEnd - YearBeg + SDayBeg - SDayEnd) / 7
             Dim HE As Short
             .TableName = "  "
             .Columns.Add("תכונות השנה")
@@ -950,10 +950,10 @@ AddColumn:
             .Rows(1).Item(0) = " " & CType(Year, String) & " שנים מבריאת העולם "
             .Rows(2).Item(0) = " " & Year1 & " "
             .Rows(3).Item(0) = " סימנה - " & Msm & " "
-            .Rows(4).Item(0) = " מספר ימיה - " & Str(Totdays - YearBeg + 1) & " "
+            .Rows(4).Item(0) = " מספר ימיה - " & Str(YearEnd - YearBeg + 1) & " "
             .Rows(5).Item(0) = " השנה " & sHshana & " "
             ' Replaces "^" with Chr(34) to put a double quote into the text.
-            .Rows(6).Item(0) = " השנה ה-" & Str(sHmonth) & Replace(" במחזור כ^ח שנים", "^", Chr(34))
+            .Rows(6).Item(0) = " השנה ה-" & Str(CycleYear28) & Replace(" במחזור כ^ח שנים", "^", Chr(34))
             .Rows(7).Item(0) = " מספר שבתותיה -" & Str(Ni)
             .Rows(8).Item(0) = " שנים מהחורבן הראשון -" & Gim(Year - 3339)
             .Rows(9).Item(0) = " שנים מהחורבן השני -" & Gim(Year - 3829)
@@ -977,9 +977,9 @@ AddColumn:
         If Password <> 4503599627370496 Then Return Nothing
         Dim sYear As Short, sMonth As Short
         Dim MZ As Short
-        Dim Shanang As Single, Day As Short, Month As Short
-        NJDTLD(NJD, TP.nTimeZone, TP.nSummer, sYear, sMonth, Day, Shanang)
-        Dim MX As Civil_Date = CivilDate(sYear, sMonth, Day, Shanang)
+        Dim Hour As Single, Day As Short, Month As Short
+        NJDTLD(NJD, TP.nTimeZone, TP.nSummer, sYear, sMonth, Day, Hour)
+        Dim MX As Civil_Date = CivilDate(sYear, sMonth, Day, Hour)
         If TextLanguage <> 1 Then
             DT.TableName = LangLoaziMonthName(sMonth, TextLanguage) & " " & sYear.ToString & " "
             DT.TableName = DT.TableName & " by " & dtZmanim.TableName & " for " & TP.EngName
@@ -996,9 +996,9 @@ AddColumn:
         SetColumnsTable(DT, dtZmanim, sDay)
 
         Dim NJD1 As Double
-        Dim HM As Short = MonthDays(sYear, sMonth)
+        Dim DaysCount As Short = MonthDays(sYear, sMonth)
         Dim DL As Short
-        For DL = 1 To HM
+        For DL = 1 To DaysCount
             DT.Rows.Add()
             DT.Rows(DL - 1)(0) = DL
             LDTNJD(NJD1, TP.nTimeZone, TP.nSummer, sYear, sMonth, DL, 12)
@@ -1008,7 +1008,7 @@ AddColumn:
                 TP.nSummer = SelDllClock
             End If
             If DL = 1 Then Msg = sSummerClockName(TP.nSummer, TextLanguage)
-            If DL = HM Then
+            If DL = DaysCount Then
                 If Msg <> sSummerClockName(TP.nSummer, TextLanguage) Then Msg = Msg & " && " & sSummerClockName(TP.nSummer, TextLanguage)
                 DT.TableName = DT.TableName & " " & Msg
             End If
@@ -1030,7 +1030,7 @@ AddColumn:
         Dim HebrewYear As Short
         Dim Hour As Single
         Dim hal As Boolean, Havdala As Boolean, TZO As Boolean, JK As Boolean
-        Dim JD3 As Short
+        Dim WeekDayNum As Short
         Dim RowOfDataTable As Integer
         Dim BZS As Boolean = Not IsChool(TP)
         Dim DataFormat As Short
@@ -1086,14 +1086,14 @@ AddColumn:
                     JK = True
                     ' Each date is taken at noon.
                     Dim JD As Double = HebDateToJd(HebrewDate(HebrewYear, HM, HD, 12), TP.nTimeZone + TP.nSummer)
-                    JD3 = JdToDay(JD, TP.nSummer + TP.nTimeZone)
+                    WeekDayNum = JdToDay(JD, TP.nSummer + TP.nTimeZone)
                     Dim Yom As Object = ""
                     ' Saturdays are labelled with the weekly portion for this place.
-                    If JD3 = 7 Then Yom = Parasha(Md, IsChool(TP))    'שבת
-                    If JD3 = 1 Then
+                    If WeekDayNum = 7 Then Yom = Parasha(Md, IsChool(TP))    'שבת
+                    If WeekDayNum = 1 Then
                         JK = False : TZO = False
                     End If
-                    If JD3 = 6 Then
+                    If WeekDayNum = 6 Then
                         Havdala = False : hal = False
                     End If
                     If DisplayYomTov Then
@@ -1106,7 +1106,7 @@ AddColumn:
                                     Yom = "ראש השנה"
                                 Case 2
                                     Yom = "ב' דראש השנה"
-                                    If JD3 <> 6 Then TZO = False : JK = False
+                                    If WeekDayNum <> 6 Then TZO = False : JK = False
                                 Case 10
                                     Yom = "יום הכיפורים"
                                 Case 15
@@ -1152,7 +1152,7 @@ AddColumn:
                             End Select
                         End If
                     End If
-                    If JD3 = 7 Then
+                    If WeekDayNum = 7 Then
                         Havdala = True : hal = True : JK = True : TZO = True
                     End If
                     ' Only days that got a label become rows. Zmanim are calculated just for
@@ -1183,7 +1183,7 @@ AddColumn:
         Dim Hour As Single
         Dim hal As Boolean
         Dim Cnt As Short = 0
-        Dim JD3 As Short
+        Dim WeekDayNum As Short
         Dim sYear As Short, sMonth As Short, sDay As Short
         Dim loaziHour As String
         Dim NJD1 As Double
@@ -1221,9 +1221,9 @@ AddColumn:
                     PP = PlaceDataByNumber(0)
                     NJD1 = HebDateToJd(HebrewDate(HebrewYear, HM, HD, 12), PP.nTimeZone + PP.nSummer)
                     NJDTLD(NJD1, PP.nTimeZone, PP.nSummer, sYear, sMonth, sDay, Hour)
-                    JD3 = JdToDay(NJD1, 2.0F)
+                    WeekDayNum = JdToDay(NJD1, 2.0F)
                     ' A row is made for a Saturday or for a day that Chag reports as "חג".
-                    If JD3 = 7 Or Hag(HebrewYear, HM, HD, IsChool(PP)) = "חג" Then
+                    If WeekDayNum = 7 Or Hag(HebrewYear, HM, HD, IsChool(PP)) = "חג" Then
                         J = J + 1
                         .Rows.Add()
                         .Rows(J - 1).Item(0) = Format(J, "00")
@@ -1287,16 +1287,16 @@ AddColumn:
         Dim ZU As Double, DD2 As String, MS1 As String
         Dim Summertime As Single, JD As Short
         Dim sDetails As String, VO As String
-        Dim HD As Short
+        Dim CivilYear As Short
         Dim K As String = ""
         Dim sCaption As String
-        For HD = 2008 To 2008 + 3
+        For CivilYear = 2008 To 2008 + 3
             sCaption = ""
             Dim DN As Short
             ' The first year is taken as 366 days and the other three as 365.
-            If HD = 2008 Then DN = 366 Else DN = 365
+            If CivilYear = 2008 Then DN = 366 Else DN = 365
             With Sp
-                LDTNJD(ZU, .nTimeZone, .nSummer, HD, 1, 1, 12)
+                LDTNJD(ZU, .nTimeZone, .nSummer, CivilYear, 1, 1, 12)
             End With
             For DD = 0 To DN - 1
                 ' Every day is computed with a summer offset of 0.
@@ -1319,13 +1319,13 @@ AddColumn:
                         DD2 = DD2 & "   " & sDetails
                     End If
                 Next
-                If HD = 2008 Then K = K & DD2 & vbCrLf
+                If CivilYear = 2008 Then K = K & DD2 & vbCrLf
                 sCaption = sCaption & DD2 & vbCrLf
             Next
             ' The file index is the year's position, 0 to 3. Answering No stops the remaining
             ' years.
-            If MsgBox("Create ZMANIM" & (HD - 2008).ToString & ".DAT File On Main Path?" & vbCrLf & vbCrLf & MainPath, vbYesNo, "Year = " & HD.ToString) = vbYes Then
-                SaveUnicodeTextFile(MainPath & "ZMANIM" & (HD - 2008).ToString & ".DAT", sCaption)
+            If MsgBox("Create ZMANIM" & (CivilYear - 2008).ToString & ".DAT File On Main Path?" & vbCrLf & vbCrLf & MainPath, vbYesNo, "Year = " & CivilYear.ToString) = vbYes Then
+                SaveUnicodeTextFile(MainPath & "ZMANIM" & (CivilYear - 2008).ToString & ".DAT", sCaption)
             Else
                 Exit For
             End If
@@ -1339,10 +1339,10 @@ AddColumn:
     ''' </summary>
     Public Function Content_Astronomy(JD As Double, TP As PlaceProperties) As DataTable
         Dim Ecliptiction As Single
-        Dim Siderial As Double
+        Dim HourAngle As Double
         Dim Azimuth As Single
         Dim Altitude As Single
-        Dim SunRa As Double
+        Dim SunLongitude As Double
         Dim SunDec As Double
         Dim HebrewYear As Integer
         Dim HebrewMonth As Integer
@@ -1357,22 +1357,22 @@ AddColumn:
             .Columns.Add("   ")
             .Columns.Add("     ")
             ' The sun's longitude is taken at the ephemeris day, JD plus DeltaT seconds.
-            SunRa = SunLong(JD + DeltaT(JD) / 86400.0F)
-            Ecliptiction = SunRa
+            SunLongitude = SunLong(JD + DeltaT(JD) / 86400.0F)
+            Ecliptiction = SunLongitude
             Dim Obl As Double = Obliquity(JD)
             ' The arctangent gives -90 to 90 degrees, so the quadrant is fixed from the
             ' longitude. At 120 degrees: tan 120 x cos 23.44 = -1.589, atan = -57.8, plus 180
             ' gives 122.2.
-            Dim Alfa As Single = ArcTangent(Tangent(SunRa) * Cosine(Obl))
-            If SunRa > 90 And SunRa < 270 Then Alfa = Alfa + 180
-            If SunRa > 270 And SunRa < 360 Then Alfa = Alfa + 360
+            Dim Alfa As Single = ArcTangent(Tangent(SunLongitude) * Cosine(Obl))
+            If SunLongitude > 90 And SunLongitude < 270 Then Alfa = Alfa + 180
+            If SunLongitude > 270 And SunLongitude < 360 Then Alfa = Alfa + 360
 
-            Siderial = Sidereal(JD) - Alfa - TP.nLongitude
+            HourAngle = Sidereal(JD) - Alfa - TP.nLongitude
             ' Declination is asin(sin obliquity x sin longitude).
-            SunDec = ArcSine(Sine(Obl) * Sine(SunRa))
+            SunDec = ArcSine(Sine(Obl) * Sine(SunLongitude))
 
-            Azimuth = ModAstroFunction.Azimuth(Siderial, SunDec, TP.nLatitude)
-            Altitude = ModAstroFunction.Altitude(Siderial, SunDec, TP.nLatitude)
+            Azimuth = ModAstroFunction.Azimuth(HourAngle, SunDec, TP.nLatitude)
+            Altitude = ModAstroFunction.Altitude(HourAngle, SunDec, TP.nLatitude)
             NJDTHD(JD, TP.nTimeZone, TP.nSummer, HebrewYear, HebrewMonth, HebrewDay, Mn)
             sDay = Gim(HebrewDay) & " " & HebMonthName(HebrewYear, HebrewMonth) & " " & Gim(HebrewYear)
             .TableName = "נתונים אסטרונומיים של השמש ל" & TP.HebName
@@ -1424,7 +1424,7 @@ AddColumn:
             .Rows(10).Item(0 + CP) = " נטייה "
             .Rows.Add()
             .Rows(11).Item(2 + CP) = " Hours Angle"
-            .Rows(11).Item(1 + CP) = Format(Siderial, "##0.###") & " "
+            .Rows(11).Item(1 + CP) = Format(HourAngle, "##0.###") & " "
             .Rows(11).Item(0 + CP) = " זווית השעה "
             .Rows.Add()
             .Rows(12).Item(2 + CP) = " Sun Azimuth"
@@ -1475,7 +1475,6 @@ AddColumn:
     ''' Tuesday (D1 = 3) uses JD - 2 and JD + 4.
     ''' </summary>
     Public Function From_1_to_7_Fun(JD As Double, MS As Integer, ByVal SP As PlaceProperties, ByVal Details As String, ByVal dtZmanim As DataTable, ByVal dtLocations As DataTable, ByVal TextLanguage As Byte) As String
-        Dim CX As String
         Dim dr = dtZmanim.Rows(MS)
         Dim D1 As Integer = JdToDay(JD, SP.nSummer + SP.nTimeZone)
         Dim JD1 As Double = JD - D1 + 1
@@ -1484,8 +1483,7 @@ AddColumn:
         Dim Z7 As Double = CalculateZmanFun(JD7, MS, dtZmanim, SP, dtLocations, True)
         Dim C1 As String = JdToZman(Z1, SP, dr("ViewOption"), TextLanguage, "אשכנז", Details)
         Dim C7 As String = JdToZman(Z7, SP, dr("ViewOption"), TextLanguage, "אשכנז", Details)
-        CX = C1 & "-" & C7
-        Return CX
+        Return C1 & "-" & C7
     End Function
 
     ''' <summary>
