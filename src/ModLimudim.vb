@@ -63,14 +63,14 @@ Module ModLimudim
         End If
         ' A plain year has twelve month entries and a leap year thirteen. The first six (or seven)
         ' months get the first pair of suffixes. Any other SignYear result leaves this part empty.
-        Dim Sign_1_5_15 As String = SignYear(MyHebDate.Year)
-        If Sign_1_5_15 = "פשוטה" Then
+        Dim YearSign As String = SignYear(MyHebDate.Year)
+        If YearSign = "פשוטה" Then
             BirurimHebDateStr(2) = ChumashBinyanBeri(MyHebDate.Month - 1) & vbCrLf
             Select Case MyHebDate.Month - 1
                 Case 0 To 5 : BirurimHebDateStr(2) &= "דמ״ה דמ״ה" & vbCrLf & "ומ״ה דב״ן"
                 Case 6 To 11 : BirurimHebDateStr(2) &= "דב״ן דמ״ה" & vbCrLf & "ודב״ן דב״ן"
             End Select
-        ElseIf Sign_1_5_15 = "מעוברת" Then
+        ElseIf YearSign = "מעוברת" Then
             BirurimHebDateStr(2) = ChumashBinyanMashberet(MyHebDate.Month - 1) & vbCrLf
             Select Case MyHebDate.Month - 1
                 Case 0 To 6 : BirurimHebDateStr(2) &= "דמ״ה דמ״ה" & vbCrLf & "ומ״ה דב״ן"
@@ -400,10 +400,10 @@ Module ModLimudim
         End Select
         Dim HD As Hebrew_Date
         HD.Day = hhd : HD.Hours = 0 : HD.Month = hhr : HD.Year = hhy
-        Dim str_sahbat As String = ModHebDate.Parasha(HD, IsChool(TP))
-        Dim CPos As Short = InStr(str_sahbat, "שבת")
-        If CPos > 0 And CPos > 2 Then str_sahbat = Left(str_sahbat, CPos - 2)
-        Return "חומש, " & str_sahbat & " " & Chumash & " עם פרש^י"
+        Dim ParashaStr As String = ModHebDate.Parasha(HD, IsChool(TP))
+        Dim CPos As Short = InStr(ParashaStr, "שבת")
+        If CPos > 0 And CPos > 2 Then ParashaStr = Left(ParashaStr, CPos - 2)
+        Return "חומש, " & ParashaStr & " " & Chumash & " עם פרש^י"
     End Function
     ''' <summary>
     ''' Covers day 1 to day 7 of JD's week. Both tractate names are shown only when the week crosses
@@ -546,9 +546,9 @@ Module ModLimudim
         If JD > 2442587.4167 Then StartJD = HebDateToJd(HebrewDate(5735, 10, 15, 0), 0) Else StartJD = HebDateToJd(HebrewDate(5684, 1, 1, 0), 0)
         ' Moving the start back one day makes the start date day 1 of the cycle.
         StartJD -= 1
-        Dim EndDaysYet As Double
-        EndDaysYet = (hj - StartJD)
-        Dim PageNum As Double = EndDaysYet Mod SumDays
+        Dim DaysFromStart As Double
+        DaysFromStart = (hj - StartJD)
+        Dim PageNum As Double = DaysFromStart Mod SumDays
         ' A remainder of 0 is the last day of the cycle.
         If PageNum <= 0 Then PageNum += SumDays
         Dim Sum_Massehtot As Integer = 0
@@ -589,7 +589,7 @@ Module ModLimudim
     ''' </summary>
     Function DafYomiJerusalme(ByVal JD As Double, ByVal Tp As PlaceProperties, Optional ByVal TextLanguage As Byte = 1) As StringAndNumberAndBoolean
         Static BookList(39) As Book
-        Static StartDay As Boolean, skisholam As Integer
+        Static StartDay As Boolean, SumPages As Integer
         Dim hdd As Single, hhd, hhr, hhy As Short
         Call NJDTHD(JD, Tp.nTimeZone, Tp.nSummer, hhy, hhr, hhd, hdd)
         ' Removes the hour part so that the day count below is in whole days.
@@ -680,9 +680,9 @@ Module ModLimudim
             BookList(38).NumberPages = 19
             BookList(39).Name = "נדה"
             BookList(39).NumberPages = 13
-            skisholam = 0
+            SumPages = 0
             For part = 1 To 39
-                skisholam += BookList(part).NumberPages
+                SumPages += BookList(part).NumberPages
             Next
         End If
         Dim start As Double = HebDateToJd(HebrewDate(5740, 5, 15, 0), Tp.nTimeZone + Tp.nSummer)
@@ -703,21 +703,21 @@ Module ModLimudim
         ' day is day 9 or 10 of month 11 in a plain year, or month 12 in a leap year. On either
         ' skipped day the result is "-".
         Dim HebDayLep As Integer = 100 * lday + tishrei
-        Dim test2 As Integer = 100 * hhr + hhd
-        If test2 = 110 Or test2 = HebDayLep Then DafYomiJerusalme.Str = "-" : Exit Function
-        If test2 > 110 And test2 < HebDayLep Then ysub += 1
-        If test2 > HebDayLep Then ysub += 2
+        Dim HebDayKey As Integer = 100 * hhr + hhd
+        If HebDayKey = 110 Or HebDayKey = HebDayLep Then DafYomiJerusalme.Str = "-" : Exit Function
+        If HebDayKey > 110 And HebDayKey < HebDayLep Then ysub += 1
+        If HebDayKey > HebDayLep Then ysub += 2
         days -= ysub
-        Dim daysy As Integer = days Mod skisholam
+        Dim CycleDay As Integer = days Mod SumPages
         ' A remainder of 0 is the last page of the whole cycle.
-        If daysy = 0 Then daysy = skisholam
+        If CycleDay = 0 Then CycleDay = SumPages
         Dim day_num As Short
         Dim bookname As String = ""
         parts = 0
         part = 1
         Do
-            If parts + BookList(part).NumberPages >= daysy Then
-                day_num = daysy - parts
+            If parts + BookList(part).NumberPages >= CycleDay Then
+                day_num = CycleDay - parts
                 bookname = BookList(part).Name
                 Exit Do
             End If
