@@ -786,7 +786,7 @@ L0:
         BearNoGGimAndDay = ""
         NoSead = ""
         HebMonthDateStr = ""
-        Dim TimeZone As Single = TP.nTimeZone, Summer As Int16 = CShort(TP.nSummer)
+        Dim TimeZone As Single = TP.nTimeZone, Summer As Int16 = TP.nSummer
         Dim CivDate As CSS.Civil_Date
         Dim DT As Date
         Dim DObj As CSS.Date_And_Message
@@ -1173,7 +1173,7 @@ L0:
             s = SelViewOptionArry(0) : ViewOptionProperty = SelViewOptionArry(1)
         End If
         If JD = -0.000000000000000001 Then JdToZman = "" : Exit Function
-        HebMonthDateStr = "" : ChoseVeNoSead = "" : JdToZman = "" : TimeZone = TP.nTimeZone : Summer = CShort(TP.nSummer)
+        HebMonthDateStr = "" : ChoseVeNoSead = "" : JdToZman = "" : TimeZone = TP.nTimeZone : Summer = TP.nSummer
 
         If JD >= 10 ^ 50 Or JD <= -10 ^ 50 Then JdToZman = "-" : Exit Function
         Select Case s

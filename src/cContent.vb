@@ -1265,7 +1265,7 @@ AddColumn:
                             ' Entry is sunset of the previous day minus Candle_Light_Time
                             ' minutes; 40 minutes is 40 / 1440 = 0.0278 days. The parentheses
                             ' pass a copy of HGT, so CalcBaseTime cannot change it.
-                            .Rows(J - 1).Item(6 + I * 2) = JdToZman(CalcBaseTime(CDbl(NJD1 - 1), (HGT), PP) - PP.Candle_Light_Time / 60 / 24, PP, "Time/24h Closest minute", 0, "אשכנז")
+                            .Rows(J - 1).Item(6 + I * 2) = JdToZman(CalcBaseTime(NJD1 - 1, (HGT), PP) - PP.Candle_Light_Time / 60 / 24, PP, "Time/24h Closest minute", 0, "אשכנז")
                             ' Exit is the "Nightfall 8.5" time on the day itself.
                             HGN.Type = "Nightfall 8.5"
                             .Rows(J - 1).Item(7 + I * 2) = JdToZman(CalcBaseTime(NJD1, (HGN), PP), PP, "Time/24h Closest minute", 0, "אשכנז")
