@@ -26,7 +26,7 @@ Public Class ucMonthlyCal_A
     Private myHebAndCivil As Boolean = False
     Private InterfaceLanguage As Byte = 1
     Private myRightToLeft As String = "RightToLeft"
-    Private myState As Byte = 2
+    Private myState As Byte = AlarmsState.Real_Time
 
     Private myForeColor As Color = Color.Empty
     Private myBackColor As Color = Color.Empty
