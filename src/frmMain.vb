@@ -717,7 +717,7 @@ StatusFound:
     Public ucMain1 As ucMain
     Private myClientStatus As String = ""
     Private myClientStatusText As String = ""
-    Private Last_Audio_State As Byte = 0
+    Private Last_Audio_State As Byte = AudioStateEnum.Bell
     Private Sub frmMain_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
 
@@ -1937,7 +1937,7 @@ StatusFound:
         Dim LastUpdateOld As Integer = LastUpdateIndex, LastUserAlamIndexOild As Integer = LastUserAlamIndex, LastRelaysIndexOld As Integer = LastRelaysIndex, LastNameIndexOld As Integer = LastNameIndex
         ReadLastUpdateIndexes()
         If LastUpdateOld < LastUpdateIndex Then
-            ucMain1.conState = 0
+            ucMain1.conState = AlarmsState.Edit
             ucMain1.ResetCivilDate()
             ' Reloading with IsFirstLoad = False keeps the saved form state and reopens the events
             ' table. It does not request the clients list again.

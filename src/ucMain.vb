@@ -14,7 +14,7 @@ Public Class ucMain
 
     Private myControlMsg As String = ""
     Private jumper As Boolean = True
-    Private myState As Byte = 2
+    Private myState As Byte = AlarmsState.Real_Time
     Private FirstEnableEvent As Int32 = -1
     Public ucAllTables1 As New ucTables
     Public ucEvents1 As New ucEvents
@@ -618,10 +618,10 @@ Public Class ucMain
                     Refresh_Suitable_Table()
                 End If
 
-                ' Event refresh runs only when the main form's audio state is 0 or 6. In any other
-                ' state the event grid just loses its selection.
+                ' Event refresh runs only when the main form's audio state is Bell or StandBy. In any
+                ' other state the event grid just loses its selection.
                 Select Case frmMain.conAudioState
-                    Case 0, 6 ' כן לבצע
+                    Case AudioStateEnum.Bell, AudioStateEnum.StandBy ' כן לבצע
                         Refresh_PrivateEvents()
                     Case Else
                         ucEvents1.dgEvents.ClearSelection()
@@ -1147,10 +1147,10 @@ Public Class ucMain
                     If i <= .dgEmergency.RowCount - 1 Then
 
                         old_conAudioState = frmMain.conAudioState
-                        ' The alarm is restarted only if the audio state is not 2 or a different
-                        ' row is selected. A held contact therefore does not restart the same
+                        ' The alarm is restarted only if the audio state is not Start_Emergency or a
+                        ' different row is selected. A held contact therefore does not restart the same
                         ' alarm on every tick.
-                        If frmMain.conAudioState <> 2 Or Not .SelRowIndex = i Then
+                        If frmMain.conAudioState <> AudioStateEnum.Start_Emergency Or Not .SelRowIndex = i Then
                             frmMain.conAudioState = enTabEmergency.UcEmergency
                             .SelRowIndex = i
                             .PlayAlarm(i)
