@@ -156,7 +156,7 @@ StatusFound:
                             ucMain1.SetUcRelaysProState(Outputs, s)
                             ucMain1.SetPowerAreas(Outputs, ucMain1.conFreeLicence, s)
                         Next
-                        If ucMain1.prRelaysOrPackages = "Package" Then
+                        If ucMain1.prRelaysOrPackages = State_Package Then
                             ucMain1.prPackageIndex = pSettings.PackagesIndex
                         End If
                     End If
@@ -875,7 +875,7 @@ StatusFound:
             If IsFirstLoad Then
                 ucMain1.prControlKind = My.Settings.Control_Kind
                 Select Case ucMain1.prControlKind
-                    Case "Virtual"
+                    Case Kind_Virtual
                     Case Else
                         conPA_Control = pSettings.PA_Control
                 End Select
@@ -1185,8 +1185,8 @@ StatusFound:
 
                 Dim IaControlStatus As String = ""
                 Select Case ucMain1.prControlKind
-                    Case "ADAM"
-                    Case "IAHAL"
+                    Case ControlKind_ADEN.ADAM
+                    Case ControlKind_ADEN.IAHAL
                         For c As Short = 0 To cIaWeb1.Length - 1
                             If Not cIaWeb1(c) Is Nothing Then
                                 IaControlStatus = IaControlStatus & ucMain1.tcRelayesStatus.TabPages(c).Text
@@ -1208,7 +1208,7 @@ StatusFound:
                                 IaControlStatus = IaControlStatus & cIaWeb1(c).prIP & "_" & cIaWeb1(c).prModel & "_"
                             End If
                         Next
-                    Case "SerialPort"
+                    Case ControlKind_ADEN.SerialPort
                 End Select
                 ucMain1.lblStatus.Text = "סטטוס: " & NotifyIconWarning.BalloonTipText & _
                     ", מספר הלקוח : " & Client_ID.ToString & vbNewLine & _
@@ -1298,13 +1298,13 @@ StatusFound:
             ' "Oref" and "Test" poll only when an internet connection is set. An unknown value
             ' leaves both the address and the timer unchanged.
             Select Case pSettings.CheckWebState
-                Case "None"
+                Case CheckWeb_None
                     conUrlAlarmAddress = ""
                     tmrCheckSiren.Enabled = False
-                Case "Oref"
+                Case CheckWeb_Oref
                     conUrlAlarmAddress = pSettings.WebOrefAddress
                     tmrCheckSiren.Enabled = conInternetConnection
-                Case "Test"
+                Case CheckWeb_Test
                     conUrlAlarmAddress = "http://www.school-bells.example/STORAGE/alerts.txt"
                     tmrCheckSiren.Enabled = conInternetConnection
             End Select
@@ -1726,7 +1726,7 @@ StatusFound:
         Dim CheckOnlyAlarms As Boolean = False
 
         Select Case conCheckWebState
-            Case "None"
+            Case CheckWeb_None
                 Exit Sub
         End Select
         Try

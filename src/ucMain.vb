@@ -67,7 +67,7 @@ Public Class ucMain
             Do
                 pSettings.Relays_or_Package = value
                 Select Case pSettings.Relays_or_Package
-                    Case "Relays"
+                    Case State_Relays
                         tcRelaysOrPackages.SelectedTab = tpRelays
                         pnlAllOnOff.Enabled = True
                         btnAllOn.Enabled = True
@@ -76,7 +76,7 @@ Public Class ucMain
                         ' editing is disabled. Package mode reverses this.
                         btnPackages.Enabled = False
                         Exit Do
-                    Case "Package"
+                    Case State_Package
                         tcRelaysOrPackages.SelectedTab = tpPackages
                         pnlAllOnOff.Enabled = True
                         btnAllOn.Enabled = False
@@ -84,7 +84,7 @@ Public Class ucMain
                         btnPackages.Enabled = True
                         Exit Do
                     Case Else
-                        value = "Relays"
+                        value = State_Relays
                 End Select
             Loop
         End Set
@@ -399,7 +399,7 @@ Public Class ucMain
             If Apply Then
                 Dim Outputs(prRelaysCount - 1) As Boolean
                 For i = 0 To 0
-                    Outputs = GetOutputs(myAudioState, prRelaysCount, i, "Package", Val(Tag))
+                    Outputs = GetOutputs(myAudioState, prRelaysCount, i, State_Package, Val(Tag))
                     SetPowerAreas(Outputs, conFreeLicence, i)
                 Next
 
@@ -731,7 +731,7 @@ Public Class ucMain
             End If
             Select Case pSettings.OnJumper
 
-                Case "All_On", "All_Off"
+                Case OnJumper_On, OnJumper_Off
 
                     jumper = cIaWeb1(0).prJumper
                     jumper = jumper
@@ -771,7 +771,7 @@ Public Class ucMain
                 Next
                 ' Package buttons reflect the values read for the last controller in the loop.
                 ' Exactly the stored package index is lit.
-                If Relays_or_Package = "Package" Then
+                If Relays_or_Package = State_Package Then
 
                     For I = 0 To 7
                         ucPackage1(I).prOn = I = packageIndex
@@ -824,14 +824,14 @@ Public Class ucMain
 
         For i = 0 To Output.Length - 1
             Select Case pSettings.OnJumper
-                Case "Ignore"
+                Case OnJumper_Ignore
                     Output(i) = Output(i)
                 ' With "All_On" a set jumper forces every output on, and with "All_Off" it forces
                 ' every output off. With "Ignore", or any other setting, the outputs are left as
                 ' given.
-                Case "All_On"
+                Case OnJumper_On
                     Output(i) = Output(i) Or jumper
-                Case "All_Off"
+                Case OnJumper_Off
                     Output(i) = Output(i) And Not jumper
             End Select
         Next
@@ -1006,7 +1006,7 @@ Public Class ucMain
                         AddHandler cIaWeb1(i).ErrMsg, AddressOf Control_MSG_Sub
                     Next
                 Case Else
-                    My.Settings.Control_Kind = "Virtual"
+                    My.Settings.Control_Kind = Kind_Virtual
                     My.Settings.Save()
             End Select
 
@@ -1091,16 +1091,16 @@ Public Class ucMain
         ucMonthlyCal1.tmrCalendar.Enabled = False
         Try
             Select Case prControlKind
-                Case "SerialPort"
+                Case ControlKind_ADEN.SerialPort
 
 
-                Case "ADAM"
+                Case ControlKind_ADEN.ADAM
                     cAdam1.prInterfaceLanguage = pSettings.InterfaceLanguage
                     cAdam1.prIP = IpAddress
                     cAdam1.prRcIndex = 0
                     cAdam1.AdamOn()
 
-                Case "IAHAL"
+                Case ControlKind_ADEN.IAHAL
                     ' IAHAL controllers are set to port 23 and serial address "00", and their
                     ' error count is reset.
                     cIaWeb1(ind).prErrCount = 0
@@ -1125,11 +1125,11 @@ Public Class ucMain
 
         Dim msg = ""
         Select Case prControlKind
-            Case "ADAM"
+            Case ControlKind_ADEN.ADAM
                 isActivArr = cAdam1.prInputArr
-            Case "IAHAL"
+            Case ControlKind_ADEN.IAHAL
                 isActivArr = cIaWeb1(0).ReadInputs()
-            Case "SerialPort"
+            Case ControlKind_ADEN.SerialPort
                 isActivArr = cIA1.prInputsArr
             Case Else
                 ' Kinds without inputs get a single inactive entry, so the loop runs without
@@ -1298,9 +1298,9 @@ Public Class ucMain
 
                 Select Case tcRelaysOrPackages.SelectedTab.Name
                     Case tpRelays.Name
-                        pSettings.Relays_or_Package = "Relays"
+                        pSettings.Relays_or_Package = State_Relays
                     Case tpPackages.Name
-                        pSettings.Relays_or_Package = "Package"
+                        pSettings.Relays_or_Package = State_Package
                 End Select
 
                 prRelaysOrPackages = pSettings.Relays_or_Package
