@@ -759,12 +759,12 @@ StatusFound:
         End Try
     End Sub
 
-    Private Sub frmMain_New_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
+    Private Sub frmMain_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         Me_Load_Sub(True)
         ReadLastUpdateIndexes()
         SetIcon()
     End Sub
-    Private Sub frmMain_New_LocationChanged(sender As Object, e As System.EventArgs) Handles Me.LocationChanged
+    Private Sub frmMain_LocationChanged(sender As Object, e As System.EventArgs) Handles Me.LocationChanged
         If Not Me.Visible Then
         Else
             If WindowState = FormWindowState.Minimized Then
@@ -775,7 +775,7 @@ StatusFound:
     Private Sub frmMain_MinimumSizeChanged(sender As Object, e As System.EventArgs) Handles Me.MinimumSizeChanged
 
     End Sub
-    Private Sub frmMain_New_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize
+    Private Sub frmMain_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize
         If Not Me.Visible Then
 
         Else
@@ -1225,7 +1225,7 @@ StatusFound:
         End Select
 
     End Sub
-    Private Sub frmMain_New_ResizeBegin(sender As Object, e As System.EventArgs) Handles Me.ResizeBegin
+    Private Sub frmMain_ResizeBegin(sender As Object, e As System.EventArgs) Handles Me.ResizeBegin
         ' The width is held at 7 * 70 + 3 = 493 pixels minimum and the height at 8 * 50 = 400.
         Dim curSize As Size = Me.Size, curWidth As Short = curSize.Width
         If curSize.Width < 7 * 70 + 3 Then Me.Width = 7 * 70 + 3
@@ -1427,7 +1427,7 @@ StatusFound:
         End With
     End Sub
 
-    Private Sub tsbSettings_Click(sender As Object, e As System.EventArgs) Handles tsbAdvanceOption.Click
+    Private Sub tsbAdvanceOption_Click(sender As Object, e As System.EventArgs) Handles tsbAdvanceOption.Click
         ' The dry-contact timer is paused while the options dialog is open, and then restored from
         ' the setting, since the dialog may change it.
         ucMain1.tmrDryContact.Enabled = False
@@ -1828,7 +1828,7 @@ StatusFound:
         End With
     End Sub
 
-    Private Sub tsbMusicPlay_Click(sender As System.Object, e As System.EventArgs) Handles tsbPlayDir.Click
+    Private Sub tsbPlayDir_Click(sender As System.Object, e As System.EventArgs) Handles tsbPlayDir.Click
         If Me.conClientStatus = "Status_Off" Then
             Beep()
             Exit Sub

@@ -1057,7 +1057,7 @@ Public Class ucMain
         End Set
     End Property
 
-    Private Sub ucAlarms_Load(sender As Object, e As System.EventArgs) Handles Me.Load
+    Private Sub ucMain_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         ucMonthlyCal1.AfterLoad = True
         ucMonthlyCal1.uc_SizeChanged()
     End Sub
@@ -1072,7 +1072,7 @@ Public Class ucMain
 
     End Sub
 
-    Private Sub ucAlarms_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize
+    Private Sub ucMain_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize
         If AfterLoad Then
             Dim X As Int16 = ucMonthlyCal1.pnlRightMargin.Width
         End If
