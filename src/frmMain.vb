@@ -1934,7 +1934,7 @@ StatusFound:
         ' Polls the shared indexes every second. Each index that grew since the last read triggers
         ' its own reload: a full reload, a manual alarm toggle, the audio sources, or the
         ' settings.
-        Dim LastUpdateOld As Integer = LastUpdateIndex, LastUserAlamIndexOild As Integer = LastUserAlamIndex, LastRelaysIndexOld As Integer = LastRelaysIndex, LastNameIndexOld As Integer = LastNameIndex
+        Dim LastUpdateOld As Integer = LastUpdateIndex, LastUserAlamIndexOld As Integer = LastUserAlamIndex, LastRelaysIndexOld As Integer = LastRelaysIndex, LastNameIndexOld As Integer = LastNameIndex
         ReadLastUpdateIndexes()
         If LastUpdateOld < LastUpdateIndex Then
             ucMain1.conState = AlarmsState.Edit
@@ -1943,7 +1943,7 @@ StatusFound:
             ' table. It does not request the clients list again.
             Me_Load_Sub(False)
         End If
-        If LastUserAlamIndexOild < LastUserAlamIndex Then
+        If LastUserAlamIndexOld < LastUserAlamIndex Then
             tsbUserAlarm_Click_SUB()
         End If
         If LastRelaysIndexOld < LastRelaysIndex Then

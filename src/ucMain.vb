@@ -674,11 +674,11 @@ Public Class ucMain
         Dim msg As String = ""
         Dim Event_Type As Byte
         Dim P_Outputs() As Boolean
-        Dim myBigIndex As Boolean
+        Dim IsHoliday As Boolean
         Try
             If dtEvents Is Nothing Then Exit Sub
 
-            FirstEnableEvent = GetFirstEnableEvent(conCivilDate, conPlace, conCalendarType, myBigIndex)
+            FirstEnableEvent = GetFirstEnableEvent(conCivilDate, conPlace, conCalendarType, IsHoliday)
             Dim is_J_Day = ""
             Dim is_H_Day = ""
 
@@ -746,8 +746,7 @@ Public Class ucMain
 
                 ' Each controller in cIaWeb1 gets its own output array built for its index rc.
                 For rc = 0 To cIaWeb1.Length - 1
-                    Dim RelaysCountC As Int16 = prRelaysCount
-                    P_Outputs = New Boolean(RelaysCountC - 1) {}
+                    P_Outputs = New Boolean(prRelaysCount - 1) {}
                     If FirstEnableEvent >= 0 Then
                         With DvEvents(FirstEnableEvent)
                             Areas = .Item("Pa_Areas").ToString
@@ -795,9 +794,9 @@ Public Class ucMain
                 msg = ex.Message
                 ' Static and measured in seconds of the day, so at most one protocol row is
                 ' written per 60 seconds; a time below the stored one is a new day.
-                Static ShowClient_Status_MSG_Counter As Int32 = 0
-                If Now.TimeOfDay.TotalSeconds > ShowClient_Status_MSG_Counter + 60 Or Now.TimeOfDay.TotalSeconds < ShowClient_Status_MSG_Counter Then
-                    ShowClient_Status_MSG_Counter = Now.TimeOfDay.TotalSeconds
+                Static LastProtocolRowSeconds As Int32 = 0
+                If Now.TimeOfDay.TotalSeconds > LastProtocolRowSeconds + 60 Or Now.TimeOfDay.TotalSeconds < LastProtocolRowSeconds Then
+                    LastProtocolRowSeconds = Now.TimeOfDay.TotalSeconds
                     If frmMain.conState = AlarmsState.Real_Time Then
                         WriteProtocolRow(conCivilDate, FileName_Or_DirName, msg, ucEvents1.dgEvents("EventText", FirstEnableEvent).Value)
                     End If
@@ -894,7 +893,7 @@ Public Class ucMain
     ''' one closes the clip and returns before any playback starts.
     ''' </summary>
     Private Sub RefreshAudio(FileName_Or_DirName As String, Event_Type As Byte)
-        Dim loop_Arr() As String
+        Dim PlayListFiles() As String
         Dim playList As Boolean
         Try
             If ucMonthlyCal1.chkTimer.Checked = False Then
@@ -934,24 +933,24 @@ Public Class ucMain
                                 bsp(0).prEvent_Type = Event_Type
                                 Select Case Event_Type
                                     Case enEvent_Type.Emergency
-                                        loop_Arr = New String() {MainPath & "Emergency Sounds\" & FileName_Or_DirName}
+                                        PlayListFiles = New String() {MainPath & "Emergency Sounds\" & FileName_Or_DirName}
                                         ' Explicit file lists reset the player's file index to -1.
                                         ' A directory event keeps the index loaded from the event
                                         ' row.
                                         bsp(0).prAudioFilesIndex = -1
-                                        bsp(0).prPlayListFiles = loop_Arr
+                                        bsp(0).prPlayListFiles = PlayListFiles
                                         bsp(0).Play()
 
                                     Case enEvent_Type.OneAudioFile
                                         ' Several files can be stored in one field, separated by
                                         ' "°". For example, "a.mp3°b.mp3" becomes two paths under
                                         ' the Media folder.
-                                        loop_Arr = Split(FileName_Or_DirName, "°")
-                                        For i = 0 To loop_Arr.Length - 1
-                                            loop_Arr(i) = MainPath & "Media\" & loop_Arr(i)
+                                        PlayListFiles = Split(FileName_Or_DirName, "°")
+                                        For i = 0 To PlayListFiles.Length - 1
+                                            PlayListFiles(i) = MainPath & "Media\" & PlayListFiles(i)
                                         Next
                                         bsp(0).prAudioFilesIndex = -1
-                                        bsp(0).prPlayListFiles = loop_Arr
+                                        bsp(0).prPlayListFiles = PlayListFiles
                                         bsp(0).Play()
 
 
@@ -1207,13 +1206,13 @@ Public Class ucMain
             If grp <= 0 Then
 
                 If tcRelayesStatus.Height > 0 Then
-                    Dim bigTp = tcRelayesStatus.TabPages(grp)
+                    Dim GroupPage = tcRelayesStatus.TabPages(grp)
                     If ucRelaysPro1(0, 0) Is Nothing Then Exit Sub
                     ' Integer conversion rounds, so 6 relays give 1 row (6 / 8 = 0.75) and 16
                     ' relays give 2 rows.
                     Dim NumberOfRows As Int16 = prRelaysCount / 8
-                    btnAllOn.Height = Int((bigTp.Height - 20) / 2)
-                    btnAllOff.Height = Int((bigTp.Height - 20) / 2)
+                    btnAllOn.Height = Int((GroupPage.Height - 20) / 2)
+                    btnAllOff.Height = Int((GroupPage.Height - 20) / 2)
 
                     Dim Margin = 4
                     For r = 0 To NumberOfRows - 1
@@ -1224,11 +1223,11 @@ Public Class ucMain
                                 Case 6
                                     ' Six relays share one full-height row. Other counts use 8
                                     ' columns, with a 4-pixel margin around each cell.
-                                    uc.Width = (bigTp.Width - Margin * 7) / 6
-                                    uc.Height = bigTp.Height - Margin * 2
+                                    uc.Width = (GroupPage.Width - Margin * 7) / 6
+                                    uc.Height = GroupPage.Height - Margin * 2
                                 Case Else
-                                    uc.Width = (bigTp.Width - Margin * 9) / 8
-                                    uc.Height = (bigTp.Height - Margin * (NumberOfRows + 1)) / NumberOfRows
+                                    uc.Width = (GroupPage.Width - Margin * 9) / 8
+                                    uc.Height = (GroupPage.Height - Margin * (NumberOfRows + 1)) / NumberOfRows
                             End Select
                             ' For example, column 2 with width 77 sits at x = 2 × 77 + 4 × 3 =
                             ' 166.
