@@ -36,9 +36,9 @@ Module modNewVersion
     ''' creation time.
     ''' </summary>
     Public Function Check_if_files_are_newer() As Boolean
-        Dim CH As Boolean = False
-        Dim DiP As String = My.Application.Info.DirectoryPath & "\"
-        Dim DI As New System.IO.DirectoryInfo(DiP)
+        Dim AnyNewer As Boolean = False
+        Dim AppPath As String = My.Application.Info.DirectoryPath & "\"
+        Dim DI As New System.IO.DirectoryInfo(AppPath)
 
         Dim Fi() As System.IO.FileInfo = DI.GetFiles
         For Each MyFi In Fi
@@ -46,14 +46,14 @@ Module modNewVersion
             If ext = ".exe" Or ext = ".dll" Then
                 ' A missing download file reports a 1601 creation time, so it never counts as
                 ' newer.
-                Dim FiNew As New System.IO.FileInfo(DiP & DownloadsDir & MyFi.Name)
-                ' Once true, CH stays true for the rest of the loop.
-                CH = CH Or (FiNew.CreationTimeUtc > MyFi.CreationTimeUtc)
-                If CH Then
-                    CH = CH
+                Dim FiNew As New System.IO.FileInfo(AppPath & DownloadsDir & MyFi.Name)
+                ' Once true, AnyNewer stays true for the rest of the loop.
+                AnyNewer = AnyNewer Or (FiNew.CreationTimeUtc > MyFi.CreationTimeUtc)
+                If AnyNewer Then
+                    AnyNewer = AnyNewer
                 End If
             End If
         Next
-        Return CH
+        Return AnyNewer
     End Function
 End Module

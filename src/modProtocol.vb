@@ -51,10 +51,9 @@ Module modProtocol
             Dim dateStr As String = Format(seldate.Day, "00") & "-" & LangLoaziMonthName(seldate.Month, 0) & "-" & seldate.Year.ToString
             Dim TimeStr As String
             Dim dStart As Date = New Date(2000, 1, 1)
-            Dim MdStart As Date = dStart
             ' Hours is added to a midnight base, so its fraction becomes minutes and seconds: 13.5
             ' gives 13:30:00.
-            TimeStr = Format(MdStart.AddHours(seldate.Hours), "HH:mm:ss")
+            TimeStr = Format(dStart.AddHours(seldate.Hours), "HH:mm:ss")
             With DtProtocol.Rows(pSettings.ProtocolIndex)
                 .Item(pr_Date) = dateStr
                 .Item(pr_TimeStr) = TimeStr
