@@ -1334,18 +1334,18 @@ StatusFound:
             Dim FileError As String() = New String() {"File Error", "תקלה בקובץ או בכרטיס קול"}
             Try
                 Dim fullpath As String = MainPath & "Media" & "\" & pSettings.ManuelFileName
-                Dim IF_Music As New IO.FileInfo(fullpath)
-                If Not IF_Music.Exists Then
-                    showMsg((NotExist(ConInterfaceLanguage) & vbNewLine & IF_Music.Name), , "Play_Or_Stop_User_Alarm_Sub")
+                Dim AudioFile As New IO.FileInfo(fullpath)
+                If Not AudioFile.Exists Then
+                    showMsg((NotExist(ConInterfaceLanguage) & vbNewLine & AudioFile.Name), , "Play_Or_Stop_User_Alarm_Sub")
                 Else
                     If bsp(AudioStateEnum.User_Alarm)(ToMic) Then
                         Dim Volume As Byte = dvAudioSources(AudioStateEnum.User_Alarm)("Volume")
-                        bsp(AudioStateEnum.User_Alarm).Play_Playlist(New String() {IF_Music.FullName}, Volume, ToMic)
+                        bsp(AudioStateEnum.User_Alarm).Play_Playlist(New String() {AudioFile.FullName}, Volume, ToMic)
                         Dim ms As Integer = bsp(AudioStateEnum.User_Alarm).getDuration * 1000
                         ' A clip shorter than 100 ms is treated as unreadable, because its length
                         ' would become the timer interval.
                         If ms < 100 Then
-                            showMsg(FileError(ConInterfaceLanguage) & vbNewLine & IF_Music.Name, , "Play_Or_Stop_User_Alarm_Sub")
+                            showMsg(FileError(ConInterfaceLanguage) & vbNewLine & AudioFile.Name, , "Play_Or_Stop_User_Alarm_Sub")
                             Exit Sub
                         End If
                         tmrUserAlarm.Interval = ms
@@ -1373,16 +1373,16 @@ StatusFound:
             Dim FileError As String() = New String() {"File Error", "תקלה בקובץ או בכרטיס קול"}
             Try
                 Dim fullpath As String = MainPath & "Alarms" & "\" & pSettings.AlarmSoundFileName
-                Dim IF_Music As New IO.FileInfo(fullpath)
-                If Not IF_Music.Exists Then
-                    showMsg((NotExist(ConInterfaceLanguage) & vbNewLine & IF_Music.Name), , "Play_Or_Stop_Siren_Sub")
+                Dim AudioFile As New IO.FileInfo(fullpath)
+                If Not AudioFile.Exists Then
+                    showMsg((NotExist(ConInterfaceLanguage) & vbNewLine & AudioFile.Name), , "Play_Or_Stop_Siren_Sub")
                 Else
                     If bsp(AudioStateEnum.Siren)(False) Then
                         Dim Volume As Byte = dvAudioSources(AudioStateEnum.Siren)("Volume")
-                        bsp(AudioStateEnum.Siren).Play_Playlist(New String() {IF_Music.FullName}, Volume, ToMic)
+                        bsp(AudioStateEnum.Siren).Play_Playlist(New String() {AudioFile.FullName}, Volume, ToMic)
                         Dim ms As Integer = bsp(AudioStateEnum.Siren).getDuration * 1000
                         If ms < 100 Then
-                            showMsg((FileError(ConInterfaceLanguage) & vbNewLine & IF_Music.Name), , "Play_Or_Stop_Siren_Sub")
+                            showMsg((FileError(ConInterfaceLanguage) & vbNewLine & AudioFile.Name), , "Play_Or_Stop_Siren_Sub")
                             Exit Sub
                         End If
                         tmrSiren.Interval = ms
