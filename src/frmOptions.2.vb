@@ -33,19 +33,19 @@ Partial Public Class frmOptions
 
         Try
 
-            ' Player slot 3 plays the manual file and slot 5 plays the siren file. The same number
-            ' goes into conAudioState and selects the row in dvAudioSources that supplies the
-            ' volume. Val gives 0 for a non-numeric volume.
+            ' The User_Alarm player plays the manual file and the Siren player plays the siren file.
+            ' The same state goes into conAudioState and selects the row in dvAudioSources that
+            ' supplies the volume. Val gives 0 for a non-numeric volume.
             If sel_Play_Or_Stop Then
                 Select Case btnName
                     Case btnUserAlarm.Name
-                        frmMain.conAudioState = 3
-                        bsp(3).Play_Playlist(New String() {MainPath & "Media\" & pSettings.ManuelFileName}, Val(dvAudioSources(3)("Volume")), False)
+                        frmMain.conAudioState = AudioStateEnum.User_Alarm
+                        bsp(AudioStateEnum.User_Alarm).Play_Playlist(New String() {MainPath & "Media\" & pSettings.ManuelFileName}, Val(dvAudioSources(AudioStateEnum.User_Alarm)("Volume")), False)
                         btnUserAlarm.Image = My.Resources.Z_Pause
 
                     Case btnPlaySiren.Name
-                        frmMain.conAudioState = 5
-                        bsp(5).Play_Playlist(New String() {MainPath & "Alarms\" & pSettings.AlarmSoundFileName}, Val(dvAudioSources(5)("Volume")), False)
+                        frmMain.conAudioState = AudioStateEnum.Siren
+                        bsp(AudioStateEnum.Siren).Play_Playlist(New String() {MainPath & "Alarms\" & pSettings.AlarmSoundFileName}, Val(dvAudioSources(AudioStateEnum.Siren)("Volume")), False)
                         btnPlaySiren.Image = My.Resources.Z_Pause
 
                 End Select
@@ -53,10 +53,10 @@ Partial Public Class frmOptions
                 frmMain.conState = frmMain.conState
                 Select Case btnName
                     Case btnUserAlarm.Name
-                        bsp(3).CloseClip()
+                        bsp(AudioStateEnum.User_Alarm).CloseClip()
                         btnUserAlarm.Image = My.Resources.Z_Play
                     Case btnPlaySiren.Name
-                        bsp(5).CloseClip()
+                        bsp(AudioStateEnum.Siren).CloseClip()
                         btnPlaySiren.Image = My.Resources.Z_Play
                 End Select
             End If
