@@ -224,7 +224,7 @@ Partial Public Class frmOptions
         If Not IsValidEmail(txtMailAddress.Text) Then
             MsgBox(stMsg1(InterfaceLanguage), MsgBoxStyle.OkOnly, txtMailAddress.Text)
 
-        ElseIf gl = txtFeedback.Text And gm = txtMailAddress.Text Then
+        ElseIf LastFeedbackLetter = txtFeedback.Text And LastFeedbackAddress = txtMailAddress.Text Then
             MsgBox(stMsg2(InterfaceLanguage))
         Else
             Try
@@ -234,8 +234,8 @@ Partial Public Class frmOptions
                 If tSendMailOk Then
                     MsgBox(stMsg3(InterfaceLanguage))
                     ' Only a letter that was sent is recorded, so a failed one can be sent again.
-                    gl = txtFeedback.Text
-                    gm = txtMailAddress.Text
+                    LastFeedbackLetter = txtFeedback.Text
+                    LastFeedbackAddress = txtMailAddress.Text
                 Else
                     ' This message is not localised, unlike the other replies.
                     MsgBox("Feedback Failed")
