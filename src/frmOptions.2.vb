@@ -251,7 +251,7 @@ Partial Public Class frmOptions
 
         End Set
     End Property
-    Private Sub cmbAlarmDevices_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAudioDevices.SelectedIndexChanged
+    Private Sub cmbAudioDevices_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAudioDevices.SelectedIndexChanged
         ' Only a user pick is saved. Setting the combo text while loading changes the selection
         ' without focus and must not overwrite the stored device.
         If cmbAudioDevices.Focused Then
@@ -504,7 +504,7 @@ Partial Public Class frmOptions
     Private Sub lblLicenceState_CursorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkMail.LinkClicked
+    Private Sub lnkMail_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkMail.LinkClicked
         ' Mail link was clicked by the user
         Dim Addr As String = ""
         Try

@@ -180,7 +180,7 @@ Partial Public Class frmOptions
 
         End Set
     End Property
-    Private Sub btnPlayDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUserAlarm.Click
+    Private Sub btnUserAlarm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUserAlarm.Click
 
         frmMain.tsbUserAlarm_Click_SUB()
 
@@ -260,7 +260,7 @@ Partial Public Class frmOptions
     End Sub
 #End Region
 
-    Private Sub Panel2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlLeft.Paint
+    Private Sub pnlLeft_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlLeft.Paint
 
     End Sub
 
@@ -478,7 +478,7 @@ Partial Public Class frmOptions
 
 #End Region
 
-    Private Sub btnPlayAlarmSound_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlaySiren.Click
+    Private Sub btnPlaySiren_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlaySiren.Click
         ' This writes the backing field directly, not prPlay_Or_Stop, so btnUserAlarm's image does
         ' not change here. Play_Or_Stop_Sub receives the toggled state: the first click plays.
         myPlay_Or_Stop = Not myPlay_Or_Stop
@@ -649,7 +649,7 @@ Partial Public Class frmOptions
 
     End Sub
 
-    Private Sub Panel2_Paint_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlRcData0.Paint
+    Private Sub pnlRcData0_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlRcData0.Paint
 
     End Sub
 

@@ -6,7 +6,7 @@ Partial Public Class frmOptions
     ''' Only user clicks are written back; when code sets the box for a newly selected address, it
     ''' lacks focus and the settings stay unchanged.
     ''' </summary>
-    Private Sub chkActiv_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIpActiv.CheckedChanged
+    Private Sub chkIpActiv_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIpActiv.CheckedChanged
         If chkIpActiv.Focused Then
             ' Expects an address to be selected in the list, since the flag is stored at that
             ' index.
