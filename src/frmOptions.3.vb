@@ -229,8 +229,8 @@ Partial Public Class frmOptions
         Else
             Try
                 Dim tSendMailOk As Boolean
-                Dim x = New Dordeza234.WS
-                tSendMailOk = x.SendContactUsMail(txtMailAddress.Text, "support@vendor.example", "Feedback", txtFeedback.Text)
+                Dim MailService = New Dordeza234.WS
+                tSendMailOk = MailService.SendContactUsMail(txtMailAddress.Text, "support@vendor.example", "Feedback", txtFeedback.Text)
                 If tSendMailOk Then
                     MsgBox(stMsg3(InterfaceLanguage))
                     ' Only a letter that was sent is recorded, so a failed one can be sent again.
