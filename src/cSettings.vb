@@ -71,15 +71,15 @@ Partial Public Class cSettings
     ''' </summary>
     Public Sub LoadSettingFromFile()
         Dim fl As String = MainPath & "Setting.txt"
-        Dim STR() As String, str1 As String
+        Dim STR() As String, FileText As String
 
         Try
             If FileExist(fl) Then
-                str1 = OpenUnicodeTextFile(fl)
+                FileText = OpenUnicodeTextFile(fl)
                 ' vbCrLf is passed where a Char is expected, so only its first character, CR, is
                 ' used. Every line after the first keeps a leading LF. That LF ends up in the name
                 ' part, which SetValue never reads.
-                STR = str1.Split(vbCrLf)
+                STR = FileText.Split(vbCrLf)
                 SetValue(STR(0), Relays_or_Package)
                 SetValue(STR(1), Areas_Names)
                 SetValue(STR(2), AutoLanguageSelection)
@@ -341,25 +341,24 @@ Partial Public Class cSettings
     ''' </summary>
     Private Sub SetValue(str As String, ByRef obj As Object)
         Try
-            Dim line As String = str
             ' Only parts 1 (type) and 2 (value) are used. Any text after a second "~" in the value
             ' is dropped.
-            Dim STR1() As String = line.Split(CChar("~"))
-            Select Case STR1(1)
+            Dim Parts() As String = str.Split(CChar("~"))
+            Select Case Parts(1)
                 Case "Boolean"
-                    If obj.GetType Is GetType(Boolean) Then obj = CBool(STR1(2))
+                    If obj.GetType Is GetType(Boolean) Then obj = CBool(Parts(2))
                 Case "Integer"
-                    obj = CInt(STR1(2))
+                    obj = CInt(Parts(2))
                 Case "Single"
-                    obj = CSng(STR1(2))
+                    obj = CSng(Parts(2))
                 Case "String"
-                    obj = STR1(2)
+                    obj = Parts(2)
                 Case "Byte"
-                    obj = CByte(STR1(2))
+                    obj = CByte(Parts(2))
                 Case "Point"
-                    If obj.GetType Is GetType(Point) Then obj = ConvertStringToPoint(STR1(2))
+                    If obj.GetType Is GetType(Point) Then obj = ConvertStringToPoint(Parts(2))
                 Case "Size"
-                    If obj.GetType Is GetType(Size) Then obj = ConvertStringToSize(STR1(2))
+                    If obj.GetType Is GetType(Size) Then obj = ConvertStringToSize(Parts(2))
             End Select
         Catch ex As Exception
         End Try
@@ -370,8 +369,7 @@ Partial Public Class cSettings
     ''' </summary>
     Public Function ConvertStringToPoint(str As String) As Point
         Dim s() As String = str.Split(CChar("_"))
-        Dim p As New Point(CInt(s(1)), CInt(s(3)))
-        Return p
+        Return New Point(CInt(s(1)), CInt(s(3)))
     End Function
 
     Public Function ConvertPointToString(p As Point) As String
@@ -381,8 +379,7 @@ Partial Public Class cSettings
     Public Function ConvertStringToSize(str As String) As Size
         ' Same layout as points: "W_800_H_600" gives Size(800, 600).
         Dim s() As String = str.Split(CChar("_"))
-        Dim ss As New Size(CInt(s(1)), CInt(s(3)))
-        Return ss
+        Return New Size(CInt(s(1)), CInt(s(3)))
     End Function
 
     Public Function ConvertSizeToString(s As Size) As String
