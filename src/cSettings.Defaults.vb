@@ -43,8 +43,7 @@ Partial Public Class cSettings
         ' On, so the relays of a ringing event are written to the controller.
         PA_Control = True
         VirtualRelaysCount = 32
-        ' Real time.
-        Form_State = 2
+        Form_State = State_RealTime
         SaveProtocol = True
         ' The first protocol row written goes to row 0.
         ProtocolIndex = -1

@@ -124,8 +124,8 @@ Partial Public Class cSettings
                     SetValue(STR(25), VirtualRelaysCount)
                     SetValue(STR(26), Form_State)
                     ' Values above 3 become 2. Negative values are kept as read.
-                    If Form_State > 3 Then
-                        Form_State = 2
+                    If Form_State > State_Emergency Then
+                        Form_State = State_RealTime
                     End If
                     Try
                         SetValue(STR(27), SaveProtocol)
