@@ -291,9 +291,9 @@ Public Class cBassPlayer
             For Each I As String In My.Computer.FileSystem.GetFiles(myMusicDir)
 
                 Dim MyFileInfo As IO.FileInfo = New IO.FileInfo(I)
-                Dim UCase As String
-                UCase = MyFileInfo.Extension.ToLower
-                Select Case UCase
+                Dim MyExtension As String
+                MyExtension = MyFileInfo.Extension.ToLower
+                Select Case MyExtension
                     ' Matching is on the lowercased extension. The .wma files rely on the basswma
                     ' plugin loaded in the constructor.
                     Case ".mp3", ".snd", ".wav", ".wma"
@@ -333,12 +333,12 @@ Public Class cBassPlayer
 
             Dim DataView1 As New DataView(MyDataTable)
 
-            ' 1 sorts by full path and 2 by last write time. Anything else sorts by the random ID,
-            ' giving a shuffled order.
+            ' Music_Order_AB sorts by full path and Music_Order_Date by last write time. Anything
+            ' else sorts by the random ID, giving a shuffled order.
             Select Case prMusicOrder
-                Case 1
+                Case Music_Order_AB
                     DataView1.Sort = "FileName"
-                Case 2
+                Case Music_Order_Date
                     DataView1.Sort = "Date"
                 Case Else
                 'randomize
@@ -447,12 +447,12 @@ Public Class cBassPlayer
                     bErr = Bass.BASS_RecordSetInput(myMicIndex, BASSInput.BASS_INPUT_ON, myMicVolume) 'start recording
             End Select
 
-            ' Code 8 is BASS_ERROR_INIT, so the recording device is initialized and selected. Code
-            ' 20 is an illegal parameter. Errors are reported only while the microphone is on.
+            ' On BASS_ERROR_INIT the recording device is initialized and selected. Errors are
+            ' reported only while the microphone is on.
             Select Case Bass.BASS_ErrorGetCode()
-                Case 0 'No error code - Everything is ok – Voila!
+                Case BASSError.BASS_OK 'No error code - Everything is ok – Voila!
 
-                Case 8
+                Case BASSError.BASS_ERROR_INIT
                     bErr = Bass.BASS_RecordInit(myMicIndex)
                     bErr = Bass.BASS_RecordSetDevice(myMicIndex)
                     If myMicOnOff Then
@@ -460,7 +460,7 @@ Public Class cBassPlayer
                     End If
                     ' The device is ready now, so the input is set once more.
                     Bass.BASS_RecordSetInput(myMicIndex, If(myMicOnOff, BASSInput.BASS_INPUT_ON, BASSInput.BASS_INPUT_OFF), myMicVolume)
-                Case 20
+                Case BASSError.BASS_ERROR_ILLPARAM
                     If myMicOnOff Then
                         ErrorReport("SetMicVolume", "This device has a problem." & vbNewLine & "Try another microphone!")
                     End If
@@ -576,10 +576,10 @@ Public Class cBassPlayer
                 ' Static across calls. The timer is disabled only the first time a given file
                 ' fails to open. A repeat failure of that same file returns without changing the
                 ' timer.
-                Static MyStr As String = ""
+                Static LastFailedFilename As String = ""
 
-                If Not MyStr = Filename Then
-                    MyStr = Filename
+                If Not LastFailedFilename = Filename Then
+                    LastFailedFilename = Filename
                     Timer1.Enabled = False
                 End If
 
@@ -873,7 +873,7 @@ Public Class cBassPlayer
     Private Function OpenMediaFile(Filename As String) As Boolean
         ' Remembers the last file name asked for, so a failed open is reported only on the first
         ' attempt for that name. Later attempts for the same name return False quietly.
-        Static Stream2 As String = ""
+        Static LastFilename As String = ""
 
         ' Stop the sound if it is playing
         If Math.Abs(stream) > 0 Then
@@ -886,9 +886,9 @@ Public Class cBassPlayer
         ' Open the stream
         stream = Bass.BASS_StreamCreateFile(Filename, 0, 0, BASSFlag.BASS_SAMPLE_FLOAT)
 
-        If Not Stream2 = Filename Then
+        If Not LastFilename = Filename Then
 
-            Stream2 = Filename
+            LastFilename = Filename
 
             ' Check the file was loaded correctly
             If stream = 0 Then
