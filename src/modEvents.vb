@@ -139,7 +139,7 @@ Module modEvents
 
         ' The Int16 counter limits the view to 32767 rows.
         For R As Int16 = 0 To DvEvents.Count - 1
-            Dim Bl As Boolean = True
+            Dim StatusOn As Boolean = True
             Dim R1 As DataRowView = DvEvents.Item(R)
             ' Used directly as a column name, so it must return 1 to 7. Any other value throws on
             ' the lookup below.
@@ -153,14 +153,14 @@ Module modEvents
             End If
             Dim DayOfWeekstr As String = "1" ' זה בשביל שניפול על היום 1 באירועים שנוצרו כיום ראשון
             ' A DBNull day cell would throw in CBool.
-            Bl = CBool(R1(DayofWeek.ToString))
-            If Bl = False Then
+            StatusOn = CBool(R1(DayofWeek.ToString))
+            If StatusOn = False Then
             Else
                 ' Checked only for rows whose day is on. After the loop, IsHoliday holds the
                 ' result for the last such row, or the caller's value if no row matched.
                 IsHoliday = Is_Holiday_New(selCivilDate)
-                Bl = Bl And Not IsHoliday
-                If Not Bl Then
+                StatusOn = StatusOn And Not IsHoliday
+                If Not StatusOn Then
                 Else
                     If CheckTime Then
                     End If
@@ -170,7 +170,7 @@ Module modEvents
             ' Writing Status can raise the editor's change flag. It is saved and put back so a
             ' status refresh isn't taken as an unsaved edit.
             Dim PrevChenged As Boolean = My.Forms.frmMain.ucMain1.ucEvents1.prFileChanged
-            R1(Ev_Status) = Bl.ToString
+            R1(Ev_Status) = StatusOn.ToString
             My.Forms.frmMain.ucMain1.ucEvents1.prFileChanged = PrevChenged
 
 
@@ -238,9 +238,9 @@ Module modEvents
         Try
             ' CInt rounds to the nearest second, with halves going to even.
             Dim TS As Integer = CInt((selCivilDate.Hours * 3600))
-            Dim TimeSpanJ As TimeSpan = New TimeSpan(0, 0, Duration_Time)
+            Dim DurationSpan As TimeSpan = New TimeSpan(0, 0, Duration_Time)
             Dim EndHour As New TimeSpan
-            EndHour = StartTime.Add(TimeSpanJ)
+            EndHour = StartTime.Add(DurationSpan)
             DistanceFromStartTime = CInt(TS - StartTime.TotalSeconds)
             Return (TS >= StartTime.TotalSeconds) And (TS <= EndHour.TotalSeconds)
         Catch ex As Exception
@@ -336,11 +336,11 @@ Module modEvents
                         dr(Ev_Duration_Time) = (Time_End - Time_Start)
                     End If
                 End If
-                Dim XXX As TimeSpan = dr(Ev_Start)
+                Dim StartTime As TimeSpan = dr(Ev_Start)
                 Dim DateX As New DateTime(2000, 1, 1)
                 ' The text follows the system long-time format. A Start of 24 hours or more spills
                 ' into the next day and shows only the time part.
-                Dim DateXStart As DateTime = DateX.AddHours(XXX.TotalHours)
+                Dim DateXStart As DateTime = DateX.AddHours(StartTime.TotalHours)
                 dr(Ev_StartView) = FormatDateTime(DateXStart, DateFormat.LongTime)
                 ' DateSort 2 turns on day 6 and also switches on the global ErevChagAsErevShabt
                 ' setting as a side effect of opening. DateSort 1 turns on days 1 to 5.
@@ -615,12 +615,12 @@ Module modEvents
             .Multiselect = True
             .Filter = "Audio Files(*.MP3;*.SND;*.WAV;*.WMA;*.WMV)|*.MP3;*.SND;*.WAV;*.WMA;*.WMV"
             If .ShowDialog = DialogResult.OK AndAlso .FileNames.Length > 0 Then
-                Dim Str1 As String = .FileNames(0).ToLower
+                Dim FirstFileName As String = .FileNames(0).ToLower
                 Dim copy As Boolean = False
                 ' Only the first selected file is tested, by a case-insensitive substring match,
                 ' and then all selected files are copied. An InterfaceLanguage other than 0 or 1
                 ' skips the prompt and copies.
-                If Str1.Contains(.InitialDirectory.ToLower) = False Then
+                If FirstFileName.Contains(.InitialDirectory.ToLower) = False Then
                     Select Case pSettings.InterfaceLanguage
                         Case 1
                             ' AbortRetryIgnore (2) Or OkCancel (1) gives 3, the YesNoCancel style,
