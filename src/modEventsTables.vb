@@ -48,16 +48,15 @@ Module modEventsTables
     End Sub
 
     Public Function ConvertTableNameToRow(ByVal TableName As String, ByVal FileName As String) As DataRow
-        Dim tmp, a() As String
+        Dim Parts() As String
         Dim i As Int16
         Dim NewRow As DataRow
 
-        tmp = TableName
-        a = tmp.Split(CChar("~"))
+        Parts = TableName.Split(CChar("~"))
 
         ' A name with fewer than 8 parts gets the default Civil row, and the user is told to set
         ' the properties again.
-        If a.Length < 8 Then
+        If Parts.Length < 8 Then
             NewRow = NewDataRowEvent(TableName, "Civil")
             Select Case frmMain.ConInterfaceLanguage
                 Case frmMain.enuLanguage.English
@@ -68,15 +67,15 @@ Module modEventsTables
 
         Else
             NewRow = DtEventsTables.NewRow
-            For i = 0 To a.Length - 1 Step 2
+            For i = 0 To Parts.Length - 1 Step 2
                 Try
-                    ' Values are placed by column position, not by the name read from a(i), so the
+                    ' Values are placed by column position, not by the name read from Parts(i), so the
                     ' encoded pairs must follow the column order set in CreateNewTable. Example:
                     ' the third pair lands in column 1.
-                    NewRow(CInt(i / 2)) = a(i + 1)
+                    NewRow(CInt(i / 2)) = Parts(i + 1)
                 Catch ex As Exception
                     Try
-                        NewRow(CInt(i / 2)) = Val(a(i + 1))
+                        NewRow(CInt(i / 2)) = Val(Parts(i + 1))
                     Catch e As Exception
                         ' If a value fits neither as text nor as a number, the row is replaced by
                         ' the default Civil row, and no later pair is read into it.
@@ -174,8 +173,8 @@ Module modEventsTables
             ' so lookups see rows ordered by start day in Hyear.
             Calc_Day_a_Month_Start_Calc(Hyear)
 
-        Catch p1 As System.Exception
-            MsgBox(p1.Message, , "RefreshDtEventsTables")
+        Catch ex As System.Exception
+            MsgBox(ex.Message, , "RefreshDtEventsTables")
         End Try
     End Sub
 
