@@ -83,17 +83,17 @@ Public Class ucEvents
     End Property
 
 
-    Private Sub DG1_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgEvents.CellClick
+    Private Sub dgEvents_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgEvents.CellClick
         If e.RowIndex < 0 Then Exit Sub
 
         SelRowIndex = e.RowIndex
         SelColIndex = e.ColumnIndex
     End Sub
-    Private Sub DG1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgEvents.CellDoubleClick
+    Private Sub dgEvents_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgEvents.CellDoubleClick
         Dim EditMode As Boolean = True
         Sub_EditEvent(EditMode)
     End Sub
-    Private Sub DG1_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgEvents.CellContentClick
+    Private Sub dgEvents_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgEvents.CellContentClick
         If e.RowIndex < 0 Then Exit Sub
         dgEvents.EndEdit()
         UpdateTitle()
@@ -614,7 +614,7 @@ Public Class ucEvents
         SendMessageW(Me.Handle, WM_APPCOMMAND, Me.Handle, APPCOMMAND_VOLUME_MUTE)
     End Sub
 
-    Private Sub ucPrivateEvents_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub ucEvents_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The media folder is created on load so that SelectFile always has a folder to open and
         ' copy into.
         If Directory.Exists(MainPath + "Media\") = False Then
