@@ -494,7 +494,7 @@ Public Class ucEvents
     End Sub
     Private Function SelectFile(ByVal kind As String, ByVal fileName As String) As String
 
-        Dim FileName1 As String = fileName
+        Dim SelFileName As String = fileName
         Dim ThisOpenFileDialog As New OpenFileDialog
         With ThisOpenFileDialog
             ' Replace applies only to the literal "Media\", so this yields MainPath & "Media" with
@@ -508,7 +508,7 @@ Public Class ucEvents
             End Select
             .FileName = fileName
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
-                FileName1 = .FileName
+                SelFileName = .FileName
                 Select Case kind
                     Case "Picture"
 
@@ -519,27 +519,27 @@ Public Class ucEvents
                 ' Yes. Any other answer returns "".
                 If Not (.FileName.Contains(.InitialDirectory)) Then
 
-                    Dim Equal As Boolean
+                    Dim Declined As Boolean
                     Select Case InterfaceLanguage
                         Case 1
-                            Equal = MsgBox("הקובץ הנבחר הוא מספריה אחרת. העתק לספריית המדיה?", vbRtlReading + vbYesNoCancel) <> MsgBoxResult.Yes
-                            If Equal Then Return ""
+                            Declined = MsgBox("הקובץ הנבחר הוא מספריה אחרת. העתק לספריית המדיה?", vbRtlReading + vbYesNoCancel) <> MsgBoxResult.Yes
+                            If Declined Then Return ""
 
                         Case 0
-                            Equal = MsgBox("the select file is from another libary. copy to the Media directory ?", MsgBoxStyle.YesNoCancel) <> MsgBoxResult.Yes
-                            If Equal Then Return ""
+                            Declined = MsgBox("the select file is from another libary. copy to the Media directory ?", MsgBoxStyle.YesNoCancel) <> MsgBoxResult.Yes
+                            If Declined Then Return ""
 
                     End Select
 
                 End If
 
                 CopyFileToSelectDir(.FileName, .InitialDirectory)
-                Dim XX As New IO.FileInfo(.FileName)
+                Dim SelFileInfo As New IO.FileInfo(.FileName)
                 ' Only the bare file name is returned, not the full path.
-                Return XX.Name
+                Return SelFileInfo.Name
             Else
                 ' If the dialog is cancelled, the name that was passed in is returned unchanged.
-                Return FileName1
+                Return SelFileName
             End If
         End With
     End Function
@@ -721,9 +721,8 @@ Public Class ucEvents
 
                 dtEvents.AcceptChanges()
                 dgEvents.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
-                Dim NewDv As DataView = DvEvents
 
-                If NewDv.Count > 0 Then
+                If DvEvents.Count > 0 Then
                     ' The edited Start may have moved the row in the sorted view, so the same
                     ' event is selected again by the ID read before the dialog.
                     SignRow(OldID)
@@ -734,7 +733,7 @@ Public Class ucEvents
 
     End Sub
     Private Sub BindDataRowViewToForm(ByVal Drv As DataRowView)
-        Dim StrIntend As String
+        Dim PaAreasStr As String
         With frmEditEvent
             .rbnBell.Enabled = True
             .rbnMusic.Enabled = True
@@ -764,7 +763,7 @@ Public Class ucEvents
                 .nudVolume.Value = 100
             End Try
 
-            StrIntend = Drv.Item("Pa_Areas").ToString
+            PaAreasStr = Drv.Item("Pa_Areas").ToString
             Dim Result As String = ""
             ' This loop runs only for A = 0, so only the first 32 characters of Pa_Areas reach
             ' lblOnStr. A shorter string is shown as 32 zeros.
@@ -773,7 +772,7 @@ Public Class ucEvents
                 If A > 0 Then Result &= " "
                 Try
 
-                    Result &= StrIntend.Substring(0 + (32 * A), 32)
+                    Result &= PaAreasStr.Substring(0 + (32 * A), 32)
                 Catch ex As Exception
                     Result &= StrDup(32, "0")
 
