@@ -108,7 +108,7 @@ Public Class ucEvents
             ' old file. That save happens only if the old file exists and the state is 0, and
             ' pending changes are accepted before it.
             If myFilename <> value Or myFilename = "" Then
-                If FileExist(myFilename) And conState = 0 Then
+                If FileExist(myFilename) And conState = State_Edit Then
                     If dtEvents IsNot Nothing Then
                         dtEvents.AcceptChanges()
                         Save_Events_Table(myFilename, dtEvents)
@@ -116,7 +116,7 @@ Public Class ucEvents
                 End If
                 myFilename = value
                 ' This name hides the grid instead of trying to open a file.
-                If myFilename = "No_File_Found.Events" Then
+                If myFilename = No_File_Found Then
                     dgEvents.Visible = False
                 ElseIf FileExist(myFilename) Then
                     dtEvents = Open_Events_Table(myFilename)
@@ -262,7 +262,7 @@ Public Class ucEvents
                 .Columns.Item("IsMusicType").Visible = False
                 .Columns.Item("Alarm_Volume").Visible = True
                 ' The check column is shown only in state 0.
-                .Columns.Item("ToDuplicate").Visible = (conState = 0)
+                .Columns.Item("ToDuplicate").Visible = (conState = State_Edit)
 
                 For I As Short = 1 To 7
                     .Columns.Item(I.ToString).Visible = True
@@ -403,7 +403,7 @@ Public Class ucEvents
 
         Try
             If dgEvents.Columns.Count > 0 Then
-                dgEvents.Columns.Item("ToDuplicate").Visible = (conState = 0)
+                dgEvents.Columns.Item("ToDuplicate").Visible = (conState = State_Edit)
             End If
         Catch ex As Exception
 
@@ -412,7 +412,7 @@ Public Class ucEvents
         For Cnt As Short = 0 To dgEvents.Rows.Count - 1
             ' Checked rows are highlighted only in state 0, which is the only state that shows the
             ' check column. All other rows are reset to white.
-            If dgEvents("ToDuplicate", Cnt).Value = True And conState = 0 Then
+            If dgEvents("ToDuplicate", Cnt).Value = True And conState = State_Edit Then
                 dgEvents.Rows(Cnt).DefaultCellStyle.BackColor = Color.FromArgb(255, 253, 221)
 
             Else
@@ -784,7 +784,7 @@ Public Class ucEvents
             .txtSelMusicDir.Text = Drv.Item("MusicDirName").ToString
             ' A negative order is replaced by 1 and written back to the row before it is used as a
             ' combo index.
-            If Drv.Item("Music_Order") < 0 Then Drv.Item("Music_Order") = CByte(1)
+            If Drv.Item("Music_Order") < 0 Then Drv.Item("Music_Order") = Music_Order_AB
             .cmbOrder.SelectedIndex = Drv.Item("Music_Order")
             .chkReplay.Checked = CType(Drv.Item("IsLoop"), Boolean)
             .prEvent_Type = CType(Drv.Item("Event_Type"), Byte)
@@ -821,8 +821,8 @@ Public Class ucEvents
 
             ' Event type 1 is marked as music with the ♫ sign. Every other type gets an empty
             ' mark.
-            If .prEvent_Type = 1 Then
-                Drv.Item("IsMusicType") = "♫"
+            If .prEvent_Type = Event_Type_Music Then
+                Drv.Item("IsMusicType") = Music_Sign
             Else
                 Drv.Item("IsMusicType") = ""
             End If
@@ -870,7 +870,7 @@ Public Class ucEvents
         Set(ByVal value As Byte)
             myState = value
             Select Case value
-                Case 0
+                Case State_Edit
                     ' State 0 lets single cells, such as the check boxes, be selected. Every other
                     ' state selects whole rows.
                     dgEvents.SelectionMode = DataGridViewSelectionMode.CellSelect
