@@ -205,7 +205,7 @@ Public Class frmEditEvent
 
     End Sub
 
-    Private Sub txtEventTitle_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEventText.KeyUp
+    Private Sub txtEventText_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEventText.KeyUp
     End Sub
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
         chkDay1.Checked = False
@@ -414,7 +414,7 @@ Public Class frmEditEvent
         End If
     End Sub
 
-    Private Sub rbnAlarms_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbnBell.CheckedChanged
+    Private Sub rbnBell_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbnBell.CheckedChanged
         ' Both handlers run on a switch, one for the unchecked button and one for the checked one,
         ' so both use the same formula.
         pnlDirAudio.Visible = rbnMusic.Checked
