@@ -149,15 +149,15 @@ Public Class frmEditEvent
     End Property
 #Region "Events"
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Dim msg() As String = New String() {"Even one day was not indicated. Continue?",
+        Dim msgNoDay() As String = New String() {"Even one day was not indicated. Continue?",
                                             "אף יום לא סומן, האם לאשר למרות זאת?"}
-        Dim msg_1() As String = New String() {"No Audio selected. Continue?",
+        Dim msgNoAudio() As String = New String() {"No Audio selected. Continue?",
                                               "לא נבחרה מנגינה, האם לאשר למרות זאת?"}
         Dim msgDurationNegative() As String = New String() {"Negative Duration!",
                                               "משך המנגינה שלילי!"}
         Dim chk As New CheckBox
         Dim blDayChecked As Boolean = False
-        Dim IsMusic As Boolean = False
+        Dim AudioMissing As Boolean = False
         Dim style As MsgBoxStyle = MsgBoxStyle.OkOnly
         If InterfaceLanguage = enumLanguage.Hebrew Then
             style = MsgBoxStyle.MsgBoxRtlReading
@@ -172,14 +172,14 @@ Public Class frmEditEvent
         End If
         Select Case prEvent_Type
             Case enmSoundKind.Musica
-                ' IsMusic is True when the source for the current type is empty. That is the
+                ' AudioMissing is True when the source for the current type is empty. That is the
                 ' folder for music and the file list for bells.
-                IsMusic = (txtSelMusicDir.Text = "")
+                AudioMissing = (txtSelMusicDir.Text = "")
             Case enmSoundKind.SirenOrBell
-                IsMusic = (txtAllFileNames_Real.Text = "")
+                AudioMissing = (txtAllFileNames_Real.Text = "")
         End Select
-        If IsMusic Then
-            Select Case MsgBox(msg_1(InterfaceLanguage), vbYesNo + style, "")
+        If AudioMissing Then
+            Select Case MsgBox(msgNoAudio(InterfaceLanguage), vbYesNo + style, "")
                 Case vbYes
                 Case vbNo
                     Exit Sub
@@ -189,7 +189,7 @@ Public Class frmEditEvent
             Or chkDay6.Checked Or chkDay7.Checked
 
         If Not blDayChecked Then
-            Select Case MsgBox(msg(InterfaceLanguage), vbYesNo + style, "")
+            Select Case MsgBox(msgNoDay(InterfaceLanguage), vbYesNo + style, "")
                 Case vbYes
                     ' Callers read IsOkExit after the form closes. Any other way of closing leaves
                     ' it False from Load.
@@ -260,8 +260,8 @@ Public Class frmEditEvent
         Shell(MainPath & "MP3Cutter\mp3cutter.exe")
     End Sub
     Private Sub btnSelectMediaDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectMediaDir.Click
-        Dim frmMedia As New FolderBrowserDialog
-        With frmMedia
+        Dim MediaDirDialog As New FolderBrowserDialog
+        With MediaDirDialog
             .ShowNewFolderButton = False
             .SelectedPath = txtSelMusicDir.Text
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -275,12 +275,12 @@ Public Class frmEditEvent
         ' lblOnStr holds one line per device, split by carriage return. The loop includes
         ' AmountOfDevices, so AmountOfDevices+1 lines are needed. Line i must have at least i+1
         ' space-separated tokens.
-        Dim Msgs() = lblOnStr.Text.Split(Chr(13))
+        Dim OnLines() = lblOnStr.Text.Split(Chr(13))
         Dim d() As String
-        Dim BassIndex As Short = 0
-        For BassIndex = 0 To LanneLor.AmountOfDevices
-            d = Msgs(BassIndex).Split(" ")
-            SetPowerAddres(d(BassIndex), BassIndex)
+        Dim DeviceIndex As Short = 0
+        For DeviceIndex = 0 To LanneLor.AmountOfDevices
+            d = OnLines(DeviceIndex).Split(" ")
+            SetPowerAddres(d(DeviceIndex), DeviceIndex)
         Next
         ' When this returns early, the relays switched above stay as set.
         If Not bsp(0)(True) Then Exit Sub
@@ -336,12 +336,12 @@ Public Class frmEditEvent
     End Sub
     Private Sub btnPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlay.Click
         Dim DirName As String
-        Dim Msgs() = lblOnStr.Text.Split(Chr(13))
+        Dim OnLines() = lblOnStr.Text.Split(Chr(13))
         Dim d() As String
-        Dim BassIndex As Short = 0
-        For BassIndex = 0 To LanneLor.AmountOfDevices
-            d = Msgs(BassIndex).Split(" ")
-            SetPowerAddres(d(BassIndex), BassIndex)
+        Dim DeviceIndex As Short = 0
+        For DeviceIndex = 0 To LanneLor.AmountOfDevices
+            d = OnLines(DeviceIndex).Split(" ")
+            SetPowerAddres(d(DeviceIndex), DeviceIndex)
         Next
         If Not bsp(0)(True) Then Exit Sub
         If PlayPause Then
