@@ -314,11 +314,11 @@ Public Class frmEditEvent
     Friend Sub SetPowerAddres(ByVal OnStr As String, ByVal Index As Short)
         Dim OutChannelCount As Short
         Select Case frmMain.ucMain1.prControlKind
-            Case "ADAM"
+            Case Kind_ADAM
                 OutChannelCount = cAdam1.prChannelsCount
-            Case "IAHAL"
+            Case Kind_IAHAL
                 OutChannelCount = cIaWeb1(Index).prOutChCount
-            Case "SerialPort"
+            Case Kind_SerialPort
                 OutChannelCount = GetRelaysCount(cIA1.prModel)
         End Select
         Dim ChannelArr(OutChannelCount - 1) As Boolean
@@ -326,11 +326,11 @@ Public Class frmEditEvent
             If y <= OnStr.Length - 1 Then ChannelArr(y) = (OnStr(y) = "1")
         Next y
         Select Case frmMain.ucMain1.prControlKind
-            Case "ADAM"
+            Case Kind_ADAM
                 cAdam1.Set_Values(ChannelArr)
-            Case "IAHAL"
+            Case Kind_IAHAL
                 cIaWeb1(Index).WriteOutputs(ChannelArr, cIaWeb1(Index).prActiv)
-            Case "SerialPort"
+            Case Kind_SerialPort
                 cIA1.SetRelaysState(ChannelArr)
         End Select
     End Sub
@@ -350,7 +350,7 @@ Public Class frmEditEvent
                     ' Names are separated by "°" and are relative to the Media folder. For
                     ' example, "a.mp3°b.mp3" gives two full paths. Empty text yields one empty
                     ' name, so the path is the Media folder itself.
-                    Dim filesNames() As String = Split(txtAllFileNames_Real.Text, "°")
+                    Dim filesNames() As String = Split(txtAllFileNames_Real.Text, Sep_String)
                     For fi As Short = 0 To filesNames.Length - 1
                         filesNames(fi) = MainPath & "Media\" & filesNames(fi)
                     Next
@@ -388,7 +388,7 @@ Public Class frmEditEvent
     Private Sub UpdateAreasOn_OLD(ByVal OnStr As String, ByVal bDefault As Boolean, ByVal Grp As Short)
         Dim str As String = ""
         If Not bDefault Then
-            Dim strAreasNames() As String = Split(pSettings.Areas_Names(Grp), "!@!")
+            Dim strAreasNames() As String = Split(pSettings.Areas_Names(Grp), SepStr)
             For i As Short = 0 To OnStr.Length - 1
                 If OnStr(i) = "1" Then
                     str = str & strAreasNames(i) & " "
@@ -438,7 +438,7 @@ Public Class frmEditEvent
    
     Private Sub txtAllFileNames_Real_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAllFileNames_Real.TextChanged
         ' The hidden field keeps the "°" list, and this shows one name per line.
-        txtAllFileNames_View.Text = txtAllFileNames_Real.Text.Replace("°", vbNewLine)
+        txtAllFileNames_View.Text = txtAllFileNames_Real.Text.Replace(Sep_String, vbNewLine)
     End Sub
 
     Private Sub nudDuration_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles nudDuration.KeyUp
