@@ -195,11 +195,11 @@ Public Class ucTables
             End If
         End If
     End Sub
-    Private Sub DG1_CellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgTables.CellClick
+    Private Sub dgTables_CellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgTables.CellClick
         ' e.RowIndex is -1 for a header click, which clears the selection.
         conSelRowIndex = CShort(e.RowIndex)
     End Sub
-    Private Sub DG1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgTables.CellDoubleClick
+    Private Sub dgTables_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgTables.CellDoubleClick
         conSelRowIndex = CShort(e.RowIndex)
         If (SelRowIndex >= 0) And (DvEventsTables.Count > 0) And tsbEdit.Enabled Then
             ' 255 matches neither Mode_Edit (0) nor Mode_Add (1). Cancelling therefore never
@@ -207,7 +207,7 @@ Public Class ucTables
             Edit_Table_Sub(255)
         End If
     End Sub
-    Private Sub DG1_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgTables.CellContentClick
+    Private Sub dgTables_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgTables.CellContentClick
         conSelRowIndex = CShort(e.RowIndex)
     End Sub
     Sub FindTable()
@@ -373,10 +373,10 @@ Public Class ucTables
     Private Sub tsbFindTable_Click(sender As System.Object, e As System.EventArgs) Handles tsbFindTable.Click
         FindTable()
     End Sub
-    Private Sub ucAllEventsTables_BackColorChanged(sender As Object, e As System.EventArgs) Handles Me.BackColorChanged
+    Private Sub ucTables_BackColorChanged(sender As Object, e As System.EventArgs) Handles Me.BackColorChanged
 
     End Sub
-    Private Sub ucAllTables_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub ucTables_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' The Hebrew year of the current civil date is kept for every later reload of the table
         ' list.
         Hyear = CivilDateToHebrew_Date(frmMain.ucMain1.conCivilDate, frmMain.conLocation.nTimeZone).Year
@@ -571,7 +571,7 @@ Public Class ucTables
             .cmbCalendarType.Text = CStr(Dr("CalendarType"))
         End With
     End Sub
-    Private Sub ucAllEventsTables_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDoubleClick
+    Private Sub ucTables_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDoubleClick
 
     End Sub
 End Class
