@@ -153,16 +153,16 @@ Public Class ucTables
 
         With DtEventsTables
             Dim i As Int16
-            Dim obj1 As Object
-            Dim obj2 As Object
+            Dim Value1 As Object
+            Dim Value2 As Object
             For i = 0 To .Columns.Count - 1
                 ' Values are swapped column by column in DtEventsTables. The rows themselves stay
                 ' in place, so the indexes refer to the table, not the view.
-                obj1 = .Rows(Index1).Item(i)
-                obj2 = .Rows(Index2).Item(i)
-                Swap(obj1, obj2)
-                .Rows(Index1).Item(i) = obj1
-                .Rows(Index2).Item(i) = obj2
+                Value1 = .Rows(Index1).Item(i)
+                Value2 = .Rows(Index2).Item(i)
+                Swap(Value1, Value2)
+                .Rows(Index1).Item(i) = Value1
+                .Rows(Index2).Item(i) = Value2
             Next
         End With
     End Sub
@@ -266,7 +266,7 @@ Public Class ucTables
                 End If
             Else
                 conSelRowIndex = -1
-                RaiseEvent Table_Changed("No_File_Found.Events")
+                RaiseEvent Table_Changed(No_File_Found)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -282,9 +282,9 @@ Public Class ucTables
             Save_Events_Table(frmMain.ucMain1.ucEvents1.prFileName, dtEvents)
             frmMain.ucMain1.ucEvents1.prFileChanged = False
         End If
-        Dim myString As String = ""
+        Dim myTableName As String = ""
         Dim myDataRow As DataRow
-        myDataRow = modEventsTables.NewDataRowEvent(myString, pSettings.sel_Calendar_Type)
+        myDataRow = modEventsTables.NewDataRowEvent(myTableName, pSettings.sel_Calendar_Type)
         BindDataRowViewToForm(myDataRow)
         With frmEditTableProperties
             .IsOkExit = False
@@ -292,7 +292,7 @@ Public Class ucTables
             ' If the dialog is cancelled, nothing is written and the list is not reloaded.
             If .IsOkExit Then
                 BindDataRowView_From_Form(myDataRow)
-                myString = CStr(myDataRow("Name"))
+                myTableName = CStr(myDataRow("Name"))
             Else
                 Exit Sub
             End If
@@ -327,7 +327,7 @@ Public Class ucTables
                 ' mySelFilename is combined with the EventsTables folder below, so it is a bare
                 ' file name. Copying a table onto its own file is refused, whatever the letter
                 ' case.
-                If mySelFilename.ToLower = (myString.ToLower & ".events") Then
+                If mySelFilename.ToLower = (myTableName.ToLower & ".events") Then
                     Select Case InterfaceLanguage
                         Case 1
                             MsgBox("השם החדש זהה לשם הישן")
@@ -338,7 +338,7 @@ Public Class ucTables
                 End If
                 Try
                     Dim myTargetFile As String
-                    myTargetFile = MainPath & "EventsTables\" & myString & ".Events"
+                    myTargetFile = MainPath & "EventsTables\" & myTableName & ".Events"
                     FileCopy(MainPath & "EventsTables\" & mySelFilename, myTargetFile)
                     Dim myDT As DataTable
                     ' The copy is reopened and saved with the new row's properties in TableName.
@@ -352,13 +352,13 @@ Public Class ucTables
 
             Case MsgBoxResult.No
                 Dim myTable As DataTable
-                myTable = modEvents.CreateNewTable(myString)
+                myTable = modEvents.CreateNewTable(myTableName)
                 myTable.TableName = ConvertRowToTableName(myDataRow)
-                Save_Events_Table(MainPath & "EventsTables\" & myString & ".Events", myTable)
+                Save_Events_Table(MainPath & "EventsTables\" & myTableName & ".Events", myTable)
 
             Case MsgBoxResult.Cancel
                 ' The properties dialog has already saved the open table under the new name.
-                Kill(MainPath & "EventsTables\" & myString & ".Events")
+                Kill(MainPath & "EventsTables\" & myTableName & ".Events")
                 Exit Sub
 
         End Select
@@ -366,7 +366,7 @@ Public Class ucTables
         RefreshBinding()
         ' FindRowIndex gives -1 when the new name is not in the reloaded view, which clears the
         ' selection.
-        conSelRowIndex = FindRowIndex(myString)
+        conSelRowIndex = FindRowIndex(myTableName)
         UpdateTitle()
     End Sub
 #End Region
