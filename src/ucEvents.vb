@@ -46,7 +46,7 @@ Public Class ucEvents
             frmMain.ucMain1.prRelaysOrPackages = RelaysOrPackage
             ' Any value other than "Package" is treated as relays.
             Select Case RelaysOrPackage
-                Case "Package"
+                Case State_Package
                     Dim PackageIndex As Short = DvEvents.Item(SelRowIndex).Item("PackageIndex").ToString
                     ' Exactly one of the eight package controls is turned on, the one matching
                     ' PackageIndex. An index outside 0 to 7 turns them all off.
