@@ -1,8 +1,8 @@
 Option Explicit On
 
 ''' <summary>
-''' Lists the emergency messages and plays the selected one on player 2, repeating it with
-''' tmrEmergency.
+''' Lists the emergency messages and plays the selected one on the emergency player, repeating
+''' it with tmrEmergency.
 ''' </summary>
 Public Class ucEmergency
 #Region " Members "
@@ -241,8 +241,8 @@ Public Class ucEmergency
         tmrEmergency.Enabled = True
     End Sub
     Friend Sub Play_Emergency_Sound(ByVal SelIndex As Short)
-        ' Nothing plays if no player has been created at index 2.
-        If bsp(2) Is Nothing Then Exit Sub
+        ' Nothing plays if no player has been created at the Start_Emergency index.
+        If bsp(AudioStateEnum.Start_Emergency) Is Nothing Then Exit Sub
         ' playback
         If SelIndex >= 0 And dtEmergencySounds.Rows.Count > 0 And _
             SelIndex <= dtEmergencySounds.Rows.Count - 1 Then
@@ -266,11 +266,11 @@ Public Class ucEmergency
                         Exit Sub
                     End If
                     ' Initiate the player object and assign the volume.
-                    Dim Player As cBassPlayer = bsp(2)
+                    Dim Player As cBassPlayer = bsp(AudioStateEnum.Start_Emergency)
                     ' Repeats come from the timer, not from player looping.
                     Dim fInfinitLoop As Boolean = False
                     Player.Play_Playlist _
-                        (New String() {FileName}, CByte(dvAudioSources(2).Item("Volume")), _
+                        (New String() {FileName}, CByte(dvAudioSources(AudioStateEnum.Start_Emergency).Item("Volume")), _
                         fInfinitLoop)
                     ' Set the timer interval according to the file duration length
                     Dim Dur As Double = Player.getDuration
@@ -286,13 +286,13 @@ Public Class ucEmergency
                 End Try
             Else 'stop playing
                 ' With PlayPause False, this call stops playback instead of starting it.
-                frmMain.conAudioState = 0
+                frmMain.conAudioState = AudioStateEnum.Bell
                 StopPlay()
             End If
         End If
     End Sub
     Private Sub StopPlay()
-        bsp(2).CloseClip()
+        bsp(AudioStateEnum.Start_Emergency).CloseClip()
         tsbPlay.Image = My.Resources.Z_Play
         tsbPlay.Enabled = True
         tsbStop.Enabled = False
@@ -377,7 +377,7 @@ Public Class ucEmergency
         frmMain.conState = frmMain.LastFrmMainState
     End Sub
     Friend Sub tsbStop_Click_Sub()
-        bsp(2).CloseClip()
+        bsp(AudioStateEnum.Start_Emergency).CloseClip()
         tmrEmergency.Enabled = False
         tsbPlay.Enabled = True
         tsbStop.Enabled = False
