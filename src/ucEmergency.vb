@@ -13,10 +13,10 @@ Public Class ucEmergency
     Private LoopCounter As Short = 0
     Private InterfaceLanguage As Byte = 1
     ''' <summary>
-    ''' Only the prState setter applies Enabled, so this starting value of 2 has no effect until
-    ''' prState is set.
+    ''' Only the prState setter applies Enabled, so this starting real-time state has no effect
+    ''' until prState is set.
     ''' </summary>
-    Private myState As Byte = 2
+    Private myState As Byte = State_RealTime
 #End Region
 
 #Region " Properties "
@@ -26,15 +26,15 @@ Public Class ucEmergency
         End Get
         Set(ByVal value As Byte)
             myState = value
-            ' 3 enables the panel and Play, 2 and 1 disable the whole panel, and 0 enables the
-            ' panel but not Play.
+            ' Emergency enables the panel and Play, real time and simulation disable the whole
+            ' panel, and Edit enables the panel but not Play.
             Select Case myState
-                Case 3
+                Case State_Emergency
                     tsbPlay.Enabled = True
                     Me.Enabled = True
-                Case 2, 1
+                Case State_RealTime, State_Simulation
                     Me.Enabled = False
-                Case 0
+                Case State_Edit
                     Me.Enabled = True
                     tsbPlay.Enabled = False
             End Select
@@ -172,9 +172,9 @@ Public Class ucEmergency
     Friend Sub DG1_CellClick_Sub(ByVal selIndex As Short)
         Dim ReEntrancy As Boolean = True
         If Not prEditMode Then
-            ' Outside edit mode a single click in state 3 starts playback at once. In edit mode
-            ' only a double click acts.
-            If myState = 3 Then PlayAlarm(selIndex)
+            ' Outside edit mode a single click in the emergency state starts playback at once. In
+            ' edit mode only a double click acts.
+            If myState = State_Emergency Then PlayAlarm(selIndex)
             Exit Sub
         Else
             If prEditMode = ReEntrancy Then Exit Sub
@@ -183,7 +183,7 @@ Public Class ucEmergency
     Friend Sub PlayAlarm(ByVal selIndex As Short)
         ' The current state is saved here, and the last timer tick restores it.
         frmMain.LastFrmMainState = frmMain.conState
-        frmMain.conState = 3
+        frmMain.conState = State_Emergency
         PlayPause = True
         LoopCounter = 0
         Play_Emergency_Sound(selIndex)
@@ -193,7 +193,7 @@ Public Class ucEmergency
         Dim ReEntrancy As Boolean = True
         SelRowIndex = CShort(e.RowIndex)
         If Not prEditMode Then
-            If myState = 3 Then PlayAlarm(SelRowIndex)
+            If myState = State_Emergency Then PlayAlarm(SelRowIndex)
         Else
             If prEditMode = ReEntrancy Then
                 If SelRowIndex >= 0 And dtEmergencySounds.Rows.Count > 0 Then
