@@ -200,14 +200,14 @@ Public Class frmHolidays
 
 #End Region
 #Region "Form Events"
-    Private Sub frmHolidaysNew_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmHolidays_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Holidays_AlramAboutChange(conFileChanged)
     End Sub
     ''' <summary>
     ''' RefreshBinding must run first, because conIndex reads dvHolidaysNew. RefreshTableList runs
     ''' last and resets the combo text again.
     ''' </summary>
-    Private Sub frmHolidaysNew_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmHolidays_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         RefreshBinding()
         conFileName = pSettings.HolidaysFilename
         dg1.Font = New Font("Arial", 12)
