@@ -427,8 +427,8 @@ Public Class frmHolidays
             Else
                 Val = MsgBox("החופשה הנבחרת תמחק!", MsgBoxStyle.MsgBoxRight + MsgBoxStyle.MsgBoxRtlReading + MsgBoxStyle.YesNo, HolidayName)
             End If
-            ' MsgBox returns 6 for Yes; any other answer cancels.
-            If Not Val = 6 Then Exit Sub
+            ' Any answer but Yes cancels.
+            If Not Val = MsgBoxResult.Yes Then Exit Sub
 
             dvHolidaysNew.Item(HolidaysIndex).Delete()
             dtHolidaysNew.AcceptChanges()
@@ -455,7 +455,7 @@ Public Class frmHolidays
         Else
             Val = MsgBox("כל החופשות ימחקו!", MsgBoxStyle.MsgBoxRight + MsgBoxStyle.MsgBoxRtlReading + MsgBoxStyle.YesNo, "")
         End If
-        If Not Val = 6 Then Exit Sub
+        If Not Val = MsgBoxResult.Yes Then Exit Sub
 
         ' Deletes from the end so the remaining view indexes do not shift during the loop.
         For i As Int16 = dvHolidaysNew.Count - 1 To 0 Step -1
@@ -627,7 +627,7 @@ Public Class frmHolidays
             Else
                 Val = MsgBox("הקובץ הנבחר ימחק!", MsgBoxStyle.MsgBoxRight + MsgBoxStyle.MsgBoxRtlReading + MsgBoxStyle.YesNo, Filename)
             End If
-            If Not Val = 6 Then Exit Sub
+            If Not Val = MsgBoxResult.Yes Then Exit Sub
 
             ' Deletes the file named in the settings, which is the one last loaded or saved.
             Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(MainPath & "Holidays\" & conFileName)
